@@ -1,0 +1,5 @@
+Namespace DesignerForms
+Partial Class MainForm
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace weltaTro
+Partial Class NumberBurnerNew
+    Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace

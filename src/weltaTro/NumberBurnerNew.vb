@@ -1,0 +1,80 @@
+Imports PowerPoint = Microsoft.Office.Interop.PowerPoint
+
+Namespace weltaTro
+Partial Public Class NumberBurnerNew
+    Inherits System.Windows.Forms.Form
+
+    Private Sub OnColorButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColor.Click
+        If ColorDialog1.ShowDialog() = DialogResult.OK Then
+            btnColor.BackColor = ColorDialog1.Color
+        End If
+    End Sub
+
+    Private Sub ApplyNumberSettings(ByVal sender As Object, ByVal e As EventArgs)
+
+        ' Zero is refused before any numbers are deleted or settings stored, so the presentation
+        ' is left as it was.
+        If txtStartingSlide.Value = 0 Then
+            MsgBox("Starting Slide Number must be at least 1.")
+            Exit Sub
+        End If
+
+        AddinModule.CurrentInstance.AppInit()
+        ApplySlideNumberFormat()
+        ' Old numbers are cleared before the new settings are stored and new numbers are added.
+        AddinModule.CurrentInstance.DeleteNumbers()
+
+        Dim pres As PowerPoint.Presentation = AddinModule.CurrentInstance.PowerPointApp.ActivePresentation
+
+        Try
+
+            AddinModule.CurrentInstance.SetNumberPrefix(txtPrefix.Text, False)
+            AddinModule.CurrentInstance.SetNumberSuffix(txtSuffix.Text, False)
+            AddinModule.CurrentInstance.SetStartNumber(txtStartingSlide.Value, False)
+            ' The high number starts one below the start number: a starting slide of 5 stores 4.
+            AddinModule.CurrentInstance.SetHighNumber(CLng(txtStartingSlide.Value) - 1, False)
+
+            AddinModule.CurrentInstance.SetNumberColor(btnColor.BackColor.ToArgb, False)
+            AddinModule.CurrentInstance.SetDate(pres, False)
+            AddinModule.CurrentInstance.SetPresName(pres, False)
+            ApplyNumberStyle()
+            AddinModule.CurrentInstance.AddNewNumbers()
+            AddinModule.CurrentInstance.TouchPresentation(pres)
+
+        Finally
+
+            ' Runs even if a setter throws, so the COM reference is always released; the exception
+            ' still propagates and the tabs below stay as they were.
+            If pres IsNot Nothing Then
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(pres)
+            End If
+
+        End Try
+
+        ' Tab 1 is enabled before it is selected, and tab 0 is disabled only after focus has
+        ' moved.
+        Me.TabControl1.TabPages(1).Enabled = True
+        Me.TabControl1.SelectedIndex = 1
+        Me.TabControl1.TabPages(0).Enabled = False
+
+        ' Shows the values as stored, not as typed.
+        txtPrefix.Text = AddinModule.CurrentInstance.GetNumberPrefix
+        txtSuffix.Text = AddinModule.CurrentInstance.GetNumberSuffix
+        txtPrefix2.Text = AddinModule.CurrentInstance.GetNumberPrefix
+        txtSuffix2.Text = AddinModule.CurrentInstance.GetNumberSuffix
+
+        ' Sets the alpha byte to FF so the button is opaque: &H0000FF becomes &HFF0000FF.
+        btnColor.BackColor = Color.FromArgb(AddinModule.CurrentInstance.GetNumberColor Or &HFF000000)
+        txtStartingSlide.Value = AddinModule.CurrentInstance.GetStartNumber
+        txtStartingSlide2.Value = AddinModule.CurrentInstance.GetHighNumber - 1
+
+    End Sub
+
+    Public Function InchesToPoint(ByVal pixels As Single) As Single
+        ' There are 72 points per inch, so 1.5 gives 108.
+        Return (72 * pixels)
+    End Function
+
+
+End Class
+End Namespace
