@@ -127,7 +127,7 @@ Friend Class WindowSubclass
 	End Function
 
 	Friend Shared Function GetResourceString(ByVal id As Int32) As Object
-		Return ResourceStrings.StringResources.anH6jTEVCK(id)
+		Return ResourceStrings.StringResources.GetString(id)
 	End Function
 	Friend Shared Sub SetHandle(ByVal target As Object, ByVal newHandle As IntPtr)
 		CType(target, WindowSubclass).Handle = newHandle
@@ -139,10 +139,10 @@ Friend Class WindowSubclass
 		Return left = right
 	End Function
 	Friend Shared Function GetWindowLong(ByVal hWnd As IntPtr, ByVal index As Int32) As IntPtr
-		Return NativeMethods.NativeMethods.bVY2AD77Kk(hWnd, index)
+		Return NativeMethods.NativeMethods.GetWindowLong(hWnd, index)
 	End Function
 	Friend Shared Function SetWindowLong(ByVal hWnd As IntPtr, ByVal index As Int32, ByVal newValue As IntPtr) As IntPtr
-		Return NativeMethods.NativeMethods.ac22Kvv0lu(hWnd, index, newValue)
+		Return NativeMethods.NativeMethods.SetWindowLong(hWnd, index, newValue)
 	End Function
 	Friend Shared Function ToInt32(ByVal value As IntPtr) As Integer
 		Return value.ToInt32()

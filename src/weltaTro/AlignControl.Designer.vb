@@ -39,7 +39,7 @@ Partial Class AlignControl
         Me.rbButtomLeft.Size = New System.Drawing.Size(14, 13)
         Me.rbButtomLeft.TabIndex = 0
         Me.rbButtomLeft.TabStop = True
-        Me.rbButtomLeft.Tag = "2"
+        Me.rbButtomLeft.Tag = "6"
         Me.rbButtomLeft.UseVisualStyleBackColor = True
         '
         'rbButtomCenter
@@ -50,7 +50,7 @@ Partial Class AlignControl
         Me.rbButtomCenter.Size = New System.Drawing.Size(14, 13)
         Me.rbButtomCenter.TabIndex = 1
         Me.rbButtomCenter.TabStop = True
-        Me.rbButtomCenter.Tag = "8"
+        Me.rbButtomCenter.Tag = "7"
         Me.rbButtomCenter.UseVisualStyleBackColor = True
         '
         'rbButtomRight
@@ -61,7 +61,7 @@ Partial Class AlignControl
         Me.rbButtomRight.Size = New System.Drawing.Size(14, 13)
         Me.rbButtomRight.TabIndex = 2
         Me.rbButtomRight.TabStop = True
-        Me.rbButtomRight.Tag = "4"
+        Me.rbButtomRight.Tag = "8"
         Me.rbButtomRight.UseVisualStyleBackColor = True
         '
         'rbTopLeft
@@ -72,7 +72,7 @@ Partial Class AlignControl
         Me.rbTopLeft.Size = New System.Drawing.Size(14, 13)
         Me.rbTopLeft.TabIndex = 3
         Me.rbTopLeft.TabStop = True
-        Me.rbTopLeft.Tag = "7"
+        Me.rbTopLeft.Tag = "1"
         Me.rbTopLeft.UseVisualStyleBackColor = True
         '
         'rbTopRight
@@ -83,7 +83,7 @@ Partial Class AlignControl
         Me.rbTopRight.Size = New System.Drawing.Size(14, 13)
         Me.rbTopRight.TabIndex = 4
         Me.rbTopRight.TabStop = True
-        Me.rbTopRight.Tag = "1"
+        Me.rbTopRight.Tag = "3"
         Me.rbTopRight.UseVisualStyleBackColor = True
         '
         'AlignControl

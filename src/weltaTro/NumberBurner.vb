@@ -217,7 +217,7 @@ Public Class NumberBurner
     ''' Returns Object, so callers convert the result with CStr.
     ''' </summary>
     Private Shared Function GetLocalizedText(ByVal id As Integer) As Object
-        Return ResourceStrings.StringResources.anH6jTEVCK(id)
+        Return ResourceStrings.StringResources.GetString(id)
     End Function
 
 #End Region

@@ -190,7 +190,7 @@ Partial Public Class NumberBurnerNew
 
     End Sub
 
-    Private Sub NumberBurnerNew_Load(sender As Object, e As EventArgs)
+    Private Sub NumberBurnerNew_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         LoadSettings()
 
@@ -260,11 +260,11 @@ Partial Public Class NumberBurnerNew
 
     End Sub
 
-    Private Sub OnFormKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnFormKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Windows.Forms.Keys.Escape Then Me.Close()
     End Sub
 
-    Private Sub OnUpdateNumbersClick(sender As Object, e As EventArgs)
+    Private Sub OnUpdateNumbersClick(sender As Object, e As EventArgs) Handles btnReNumber.Click
 
         Dim x1 As Long
 
@@ -293,7 +293,7 @@ Partial Public Class NumberBurnerNew
 
     End Sub
 
-    Private Sub OnDeleteNumbersClick(sender As Object, e As EventArgs)
+    Private Sub OnDeleteNumbersClick(sender As Object, e As EventArgs) Handles btnDelete.Click
 
         AddinModule.CurrentInstance.DoDelete()
 
@@ -318,7 +318,7 @@ Partial Public Class NumberBurnerNew
 
 #Region "Tabs"
 
-    Private Sub OnTabSelecting(sender As Object, e As TabControlCancelEventArgs)
+    Private Sub OnTabSelecting(sender As Object, e As TabControlCancelEventArgs) Handles TabControl1.Selecting
 
         ' Switching by mouse, keyboard or code is refused for any disabled page.
         e.Cancel = Not e.TabPage.Enabled
@@ -329,14 +329,14 @@ Partial Public Class NumberBurnerNew
 
 #Region "Menu"
 
-    Private Sub OnColorBoxClick(sender As Object, e As EventArgs)
+    Private Sub OnColorBoxClick(sender As Object, e As EventArgs) Handles PictureBox1.Click, PictureBox2.Click, PictureBox3.Click, PictureBox5.Click, PictureBox6.Click, PictureBox7.Click, PictureBox8.Click
 
         ' The tooltip stays visible for 10 seconds.
         ToolTip1.Show(ToolTip1.GetToolTip(TryCast(sender, System.Windows.Forms.PictureBox)), CType(sender, IWin32Window), 10000)
 
     End Sub
 
-    Private Sub OnHelpLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub OnHelpLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblBuyNow.LinkClicked
         Process.Start(uRealSite & "/2012/03/23/the-amazing-realign-function/")
     End Sub
 

@@ -2,7 +2,7 @@ Namespace weltaTro
 Partial Public Class NumberBurnerNew
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawFontItem(sender As Object, e As DrawItemEventArgs)
+    Private Sub DrawFontItem(sender As Object, e As DrawItemEventArgs) Handles comboFonts.DrawItem
         e.DrawBackground()
         If (e.State And DrawItemState.Focus) <> 0 Then e.DrawFocusRectangle()
 
@@ -67,7 +67,7 @@ Partial Public Class NumberBurnerNew
     ''' edDist1 holds the horizontal margin and edDist2 the vertical one; BottomCenter stores only
     ''' the bottom margin, and Case Else sends any state not listed to BottomRight.
     ''' </summary>
-    Private Sub ApplyAlignIndents(sender As Object, e As AlignEventArgs)
+    Private Sub ApplyAlignIndents(sender As Object, e As AlignEventArgs) Handles AlignControl1.AlignStateOff
         Dim amod As AddinModule = AddinModule.CurrentInstance
 
         Select Case e.State
@@ -89,7 +89,7 @@ Partial Public Class NumberBurnerNew
 
     End Sub
 
-    Private Sub RefreshIndentLabels(sender As Object, e As AlignEventArgs)
+    Private Sub RefreshIndentLabels(sender As Object, e As AlignEventArgs) Handles AlignControl1.AlignStateOn
         ' BottomCenter has no horizontal margin, so its field is disabled and keeps its last
         ' value.
         lblDist1.Enabled = Not (e.State = AlignState.BottomCenter)
@@ -187,7 +187,7 @@ Partial Public Class NumberBurnerNew
     ''' PanelOptions and LineControl1 are single controls shared by both tab pages, so they are
     ''' moved by reparenting to whichever tab is selected.
     ''' </summary>
-    Private Sub LayoutTabPanels(sender As Object, e As System.EventArgs)
+    Private Sub LayoutTabPanels(sender As Object, e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         'Go to top
         PanelOptions.Location = New Point(_horizontalMargin, 75)
 

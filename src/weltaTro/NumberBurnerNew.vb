@@ -10,7 +10,7 @@ Partial Public Class NumberBurnerNew
         End If
     End Sub
 
-    Private Sub ApplyNumberSettings(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ApplyNumberSettings(ByVal sender As Object, ByVal e As EventArgs) Handles btnNumber.Click
 
         ' Zero is refused before any numbers are deleted or settings stored, so the presentation
         ' is left as it was.
@@ -46,7 +46,7 @@ Partial Public Class NumberBurnerNew
             ' Runs even if a setter throws, so the COM reference is always released; the exception
             ' still propagates and the tabs below stay as they were.
             If pres IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(pres)
+                Marshal.ReleaseComObject(pres)
             End If
 
         End Try
@@ -73,6 +73,61 @@ Partial Public Class NumberBurnerNew
     Public Function InchesToPoint(ByVal pixels As Single) As Single
         ' There are 72 points per inch, so 1.5 gives 108.
         Return (72 * pixels)
+    End Function
+
+    Private Const uRealSite As String = "http://www.helpdesk.example"
+
+    Private Const FontSizeDescription As String = "{0}, {1} pt, {2}"
+    Private Const BoldDescription As String = "Bold"
+    Private Const ItalicDescription As String = "Italic"
+    Private Const UnderlineDescription As String = "Underline"
+    Private Const StrikethroughDescription As String = "Strikethrough"
+    Private Const InchesDescription As String = "{0} in from bottom, centered"
+    Private Const DistTopFromRightDescription As String = "{0} in from top, {1} in from right"
+    Private Const DistBottomFromLeftDescription As String = "{0} in from bottom, {1} in from left"
+    Private Const DistTopFromLeftDescription As String = "{0} in from top, {1} in from left"
+    Private Const DistBottomFromRightDescription As String = "{0} in from bottom, {1} in from right"
+
+    ''' <summary>
+    ''' Fills the font boxes and the corner from the presentation's tags; setting the corner raises
+    ''' AlignStateOn, so RefreshIndentLabels fills the margins from the stored indents.
+    ''' </summary>
+    Private Sub LoadSettings()
+        Dim nAddinModule As AddinModule = AddinModule.CurrentInstance
+        Dim myFont As System.Drawing.Font
+
+        For Each fntFamily As FontFamily In FontFamily.Families
+            comboFonts.Items.Add(fntFamily.Name)
+        Next
+        comboFontSize.Items.AddRange(New Object() {"8", "9", "10", "11", "12", "14", "16", "18", "20", "24", "28", "36", "48", "72"})
+
+        ' Read back with the same invariant conversion ApplyNumberStyle stores it with; with no
+        ' stored font the presentation's number parameters give the default.
+        If nAddinModule.GetFontName = "" Then
+            myFont = New Font(nAddinModule.GetShapeParams.FontName, nAddinModule.GetShapeParams.FontSize)
+        Else
+            myFont = CType(New FontConverter().ConvertFromInvariantString(nAddinModule.GetFontName), Font)
+        End If
+
+        comboFonts.Text = myFont.Name
+        comboFontSize.Text = CStr(myFont.Size)
+        btnBold.Checked = myFont.Bold
+        btnItalic.Checked = myFont.Italic
+        btnUnderline.Checked = myFont.Underline
+        btnStrikeout.Checked = myFont.Strikeout
+
+        AlignControl1.SetAlignState(CType(nAddinModule.GetShapeAlign, AlignState))
+    End Sub
+
+    Private Sub short_life_cleanup(ByVal pres As PowerPoint.Presentation)
+        Marshal.ReleaseComObject(pres)
+    End Sub
+
+    ''' <summary>
+    ''' Returns Object, so callers convert the result with CStr.
+    ''' </summary>
+    Private Shared Function GetLocalizedText(ByVal id As Integer) As Object
+        Return ResourceStrings.StringResources.GetString(id)
     End Function
 
 

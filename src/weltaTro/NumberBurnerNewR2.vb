@@ -35,7 +35,7 @@ Public Class NumberBurnerNewR2
             If Not oPres Is Nothing Then
                 ' This runs in Finally so the COM reference is released even when a setter or
                 ' AddNewNumbers throws.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(oPres)
+                Marshal.ReleaseComObject(oPres)
             End If
         End Try
         ' Page 1 must be enabled before it is selected, because TabControl1_Selecting cancels any

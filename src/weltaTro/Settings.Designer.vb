@@ -5,7 +5,7 @@ Public Class Settings
         Return CType(addinModule, AddinExpress.MSO.ADXAddinModule).RegistryKey
     End Function
     Friend Shared Function GetResourceString(ByVal id As Int32) As Object
-        Return ResourceStrings.ResourceProvider.anH6jTEVCK(id)
+        Return ResourceStrings.StringResources.GetString(id)
     End Function
     Friend Shared Function ConcatStrings(ByVal first As Object, ByVal second As Object) As Object
         Return CType(first, String) & CType(second, String)

@@ -138,7 +138,7 @@ Public Class TOCLine
     ''' Replaces the page number in the string with the new page number
     ''' </summary>
     Public Sub setPageNumber()
-        Dim regex_result As MatchCollection = Regex.Matches(line, "\t.*$")
+        Dim regex_result As MatchCollection = Regex.Matches(line, "\t[^\t]*$")
         ' A line without a tab is left unchanged.
         If regex_result.Count > 0 Then
             Dim start_pos As Integer = regex_result(0).Index + 1

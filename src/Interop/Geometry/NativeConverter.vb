@@ -38,7 +38,7 @@ Module NativeConverter
 
         ' Message.Create takes the message id as Integer, hence the conversion of the second
         ' field.
-        Return Message.Create(m.cWRlnLles6, CInt(m.zrileyH2EQ), m.h56l09VRFW, m.NJ8lgVBoRE)
+        Return Message.Create(m.hwnd, CInt(m.message), m.wParam, m.lParam)
 
     End Function
 

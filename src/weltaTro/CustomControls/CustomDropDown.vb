@@ -5,7 +5,7 @@ Namespace weltaTro.CustomControls
     <System.Runtime.InteropServices.ComVisible(False)>
     Public Class CustomDropDown
         Inherits Control
-        <ComponentModel.Browsable(False)> Public Property Items As List(Of Object)
+        <System.ComponentModel.Browsable(False)> Public Property Items As List(Of Object)
         Dim maxItemsVisible As Integer = 24
         Dim dropDownMenu As ToolStripDropDown = Nothing
         Dim panel As FieldsMenuPanel = Nothing
@@ -57,8 +57,8 @@ Namespace weltaTro.CustomControls
                 Return Styles.ButtonFontColorDefault
             End Get
         End Property
-        <ComponentModel.Browsable(True)> Public Event SelectionChangeCommitted As EventHandler
-        <ComponentModel.Browsable(False)> Public Property SelectedIndex As Integer
+        <System.ComponentModel.Browsable(True)> Public Event SelectionChangeCommitted As EventHandler
+        <System.ComponentModel.Browsable(False)> Public Property SelectedIndex As Integer
             Get
                 Return _selectedIndex
             End Get
@@ -80,7 +80,7 @@ Namespace weltaTro.CustomControls
                 RaiseEvent SelectionChangeCommitted(Me, EventArgs.Empty)
             End Set
         End Property
-        <ComponentModel.Browsable(False)>
+        <System.ComponentModel.Browsable(False)>
         Public ReadOnly Property SelectedItem As Object
             Get
                 If Not (Items.Count > 0) Then

@@ -312,7 +312,7 @@ Public Class FormsManager
 #End Region
 
     Friend Shared Function LookupString(index As Integer) As String
-        Return CStr(ResourceProvider.GetString(index))
+        Return CStr(ResourceStrings.StringResources.GetString(index))
     End Function
 
 End Class
