@@ -296,7 +296,7 @@ Partial Public Class AddinModule
         Call MsgBox(My.Resources.reverse_complete, MsgBoxStyle.Information, GetHelperValue(2930))
     End Sub
 
-    Private Sub OnBurnerClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As System.Boolean)
+    Private Sub OnBurnerClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As System.Boolean) Handles AdxRibbonButton1.OnClick
         LaunchNumberBurnerForm()
     End Sub
 
@@ -313,18 +313,18 @@ Partial Public Class AddinModule
     End Sub
 
 
-    Private Sub OnAboutClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As System.Boolean)
+    Private Sub OnAboutClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As System.Boolean) Handles AdxRibbonButtonAbout.OnClick
         'displays version number and about dialog
         Call New About().ShowDialog()
     End Sub
-    Private Sub OnHelpClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As System.Boolean)
+    Private Sub OnHelpClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As System.Boolean) Handles AdxRibbonButtonHelp.OnClick
         ShowHelp()
     End Sub
 
 
     '---------------
     'Sort submenu on ribbon.  only makes change if selection is made.
-    Private Sub OnLicenseCheck(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal option_selected As String, ByVal selectedId As Integer)
+    Private Sub OnLicenseCheck(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal option_selected As String, ByVal selectedId As Integer) Handles AdxRibbonGallery1.OnAction
         ' The validation key is passed to either constructor below.
         Dim validationKey As String = CStr(GetHelperValue(2020))
         Dim storedLicense As String = String.Empty
