@@ -20,9 +20,9 @@ Partial Public Class NumberBurnerNew
         End If
 
         AddinModule.CurrentInstance.AppInit()
-        ApplySlideNumberFormat()
         ' Old numbers are cleared before the new settings are stored and new numbers are added.
         AddinModule.CurrentInstance.DeleteNumbers()
+        ApplySlideNumberFormat()
 
         Dim pres As PowerPoint.Presentation = AddinModule.CurrentInstance.PowerPointApp.ActivePresentation
 

@@ -33,24 +33,7 @@ Namespace Microsoft.Office.Interop.PowerPoint
         Public Property Name As String = "Calibri"
         Public Property Bold As MsoTriState = MsoTriState.msoFalse
         Public Property Italic As MsoTriState = MsoTriState.msoFalse
-        Public ReadOnly Property Color As New ColorFormat()
-    End Class
-
-    Public Class ColorFormat
-        Private _rgb As Integer
-
-        Friend Sub New()
-        End Sub
-
-        ' An Office colour holds red, green and blue in its low 24 bits only.
-        Public Property RGB As Integer
-            Get
-                Return _rgb
-            End Get
-            Set(value As Integer)
-                _rgb = value And &HFFFFFF
-            End Set
-        End Property
+        Public ReadOnly Property Color As New Microsoft.Office.Core.ColorFormat()
     End Class
 
     Public Class ParagraphFormat
