@@ -104,7 +104,8 @@ Partial Public Class NumberBurnerNew
         ' Read back with the same invariant conversion ApplyNumberStyle stores it with; with no
         ' stored font the presentation's number parameters give the default.
         If nAddinModule.GetFontName = "" Then
-            myFont = New Font(nAddinModule.GetShapeParams.FontName, nAddinModule.GetShapeParams.FontSize)
+            Dim nParms As ShapeParams = nAddinModule.GetShapeParams
+            myFont = New Font(nParms.FontName, nParms.FontSize)
         Else
             myFont = CType(New FontConverter().ConvertFromInvariantString(nAddinModule.GetFontName), Font)
         End If
