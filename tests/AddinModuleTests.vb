@@ -112,17 +112,16 @@ Public Class AddinModuleTests
     End Sub
 
     <Fact>
-    Public Sub RecolorChangesOnlyNumbersWithHeightTagAndOldColour()
-        Dim addin = Numbered(2)
+    Public Sub RecolorGivesNumbersOfTheOldColourTheNewOne()
+        Dim addin = Numbered(3)
         Dim oldColor As Integer = addin.GetNumberColor() And &HFFFFFF
-        addin.GetNumberShape(Slide(addin, 1)).Tags.Add("bt_TextboxHeight", "16")
+        addin.GetNumberShape(Slide(addin, 3)).TextFrame.TextRange.Font.Color.RGB = &H123456
         addin.SetNumberColor(Color.Red.ToArgb)
-        addin.NumberParms.FontColor = addin.GetNumberColor()
-        Dim before = addin.GetNumberShape(Slide(addin, 2)).TextFrame.TextRange.Font.Color.RGB
-
         addin.RecolorSlideNumbers(oldColor)
-        Assert.Equal(ColorTranslator.FromOle(Color.Red.ToArgb).ToArgb And &HFFFFFF, addin.GetNumberShape(Slide(addin, 1)).TextFrame.TextRange.Font.Color.RGB)
-        Assert.Equal(before, addin.GetNumberShape(Slide(addin, 2)).TextFrame.TextRange.Font.Color.RGB)
+
+        Assert.Equal(ColorTranslator.ToOle(Color.Red), addin.GetNumberShape(Slide(addin, 1)).TextFrame.TextRange.Font.Color.RGB)
+        Assert.Equal(ColorTranslator.ToOle(Color.Red), addin.GetNumberShape(Slide(addin, 2)).TextFrame.TextRange.Font.Color.RGB)
+        Assert.Equal(&H123456, addin.GetNumberShape(Slide(addin, 3)).TextFrame.TextRange.Font.Color.RGB)
     End Sub
 
     <Fact>

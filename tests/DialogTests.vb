@@ -168,6 +168,7 @@ Public Class DialogTests
         ' The count starts at the stored high number (3) and moves on at every slide, so slide 3 gets 5.
         Assert.Equal({"1", "2", "5"}, NumberTexts(addin))
         Assert.Equal(If(changed, Color.Blue.ToArgb(), before), addin.GetNumberColor())
+        Assert.Equal(ColorTranslator.ToOle(Color.FromArgb(addin.GetNumberColor())), NumberShape(addin, 1).TextFrame.TextRange.Font.Color.RGB)
     End Sub
 
     <Fact>

@@ -79,6 +79,29 @@ Public Class NumberBurnerTests
         Assert.Equal(72.0!, NumberShape(addin, 3).Top)
     End Sub
 
+    <Fact>
+    Public Sub NewUpdateRecoloursAndMovesTheNumbersKeepingTheirFont()
+        Dim addin = LoadAddin(2)
+        Dim first = Open(Of NumberBurnerNew)(addin)
+        first.comboFontSize.Text = "20"
+        Number(first, 1, first.AlignControl1.rbButtomRight, 0.5D, 0.5D)
+        first.Close()
+        Dim dlg = Open(Of NumberBurnerNew)(addin)
+        dlg.btnColor.BackColor = Color.Green
+        dlg.AlignControl1.rbTopLeft.Checked = True
+        dlg.edDist1.Value = 1D
+        dlg.edDist2.Value = 1D
+        dlg.btnReNumber.PerformClick()
+
+        For i As Integer = 1 To 2
+            Dim shape = NumberShape(addin, i)
+            Assert.Equal(ColorTranslator.ToOle(Color.Green), shape.TextFrame.TextRange.Font.Color.RGB)
+            Assert.Equal(20.0!, shape.TextFrame.TextRange.Font.Size)
+            Assert.Equal(72.0!, shape.Left)
+            Assert.Equal(72.0!, shape.Top)
+        Next
+    End Sub
+
     <Theory>
     <InlineData(DialogResult.Yes)>
     <InlineData(DialogResult.No)>
@@ -225,9 +248,11 @@ Public Class NumberBurnerTests
         dlg.txtStartingSlide.Value = 1
         dlg.btnNumber.PerformClick()
         addin.PowerPointApp.ActivePresentation.Slides.Add(3)
+        dlg.txtFontColor2.BackColor = Color.Green
         dlg.btnReNumber.PerformClick()
         Assert.Equal({"1", "2"}, NumberTexts(addin).Take(2))
         Assert.NotEqual("", NumberTexts(addin)(2))
+        Assert.Equal(ColorTranslator.ToOle(Color.Green), NumberShape(addin, 1).TextFrame.TextRange.Font.Color.RGB)
     End Sub
 
     <Theory>

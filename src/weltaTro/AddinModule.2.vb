@@ -187,6 +187,7 @@ Partial Public Class AddinModule
                 'adding tags allows us to positively identify shapes owned by the addin
                 'note that we set the textframe object that we'll use as a template later
                 .Tags.Add(PrideLinTextNumber, gnTEXT_FIELD_NAME)
+                .Tags.Add(TAG_TEXTBOX_HEIGHT, NumberParms.TextBoxHeight)
                 'Add name to object
                 .Name = NumberParms.TextBoxShapeName
                 SetDate(oNewTextBox)

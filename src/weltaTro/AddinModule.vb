@@ -275,7 +275,8 @@ Partial Public Class AddinModule
 
     ''' <summary>
     ''' With the default of -1 no shape passes the colour test, so nothing is recoloured. Only
-    ''' number shapes whose font colour compares equal to lPreviousColor get NumberParms applied.
+    ''' number shapes whose font colour compares equal to lPreviousColor get NumberParms applied,
+    ''' with the stored colour.
     ''' </summary>
     Public Sub RecolorSlideNumbers(Optional ByVal lPreviousColor As Integer = -1)
 
@@ -300,11 +301,9 @@ Partial Public Class AddinModule
                                         ' Find Number shape
                                         If CurrentShape.Tags(TAG_TYPE) = TAG_TYPE_NUMBER Then
 
-                                            ' A number shape without a height tag ends the scan of
-                                            ' this slide, so any later shapes on the same slide
-                                            ' are not recoloured.
+                                            ' A number shape without a height tag is skipped.
                                             If CurrentShape.Tags(TAG_TEXTBOX_HEIGHT).Length <= 0 Then
-                                                Exit For
+                                                Continue For
                                             End If
 
                                             ' Does the Number have the previous color?
@@ -314,6 +313,7 @@ Partial Public Class AddinModule
                                                 ' NumberParms stays Nothing until AppInit has run,
                                                 ' and this check skips applying it in that case.
                                                 If NumberParms IsNot Nothing Then
+                                                    NumberParms.FontColor = lCurrentTextboxColor
                                                     NumberParms.ApplyParams(CurrentShape)
                                                 End If
 

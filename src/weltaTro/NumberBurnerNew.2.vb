@@ -272,15 +272,15 @@ Partial Public Class NumberBurnerNew
         ' and is then passed to RecolorSlideNumbers.
         x1 = AddinModule.CurrentInstance.GetNumberColor And &HFFFFFF
 
+        ' Formatting is applied before recolouring, realigning and renumbering, so those steps use
+        ' the dialog's font and place.
+        ApplySlideNumberFormat()
+
         ' Both sides are opaque, so a difference only in the top byte does not count as a change.
         If btnColor.BackColor <> Color.FromArgb(AddinModule.CurrentInstance.GetNumberColor Or &HFF000000) Then
             AddinModule.CurrentInstance.SetNumberColor(btnColor.BackColor.ToArgb, False)
             AddinModule.CurrentInstance.RecolorSlideNumbers(CInt(x1))
         End If
-
-        ' Formatting is applied before realigning and renumbering, so those steps use the new
-        ' parameters.
-        ApplySlideNumberFormat()
 
         AddinModule.CurrentInstance.ReAlignSlides()
 
