@@ -58,11 +58,22 @@ Public Class AddinModuleTests
     End Sub
 
     <Fact>
-    Public Sub UpdateNumbersOnlyFillsUnnumberedSlidesByPosition()
-        Dim addin = Numbered(3)
-        addin.GetNumberShape(Slide(addin, 2)).Delete()
+    Public Sub UpdateGivesUnnumberedSlidesTheNextFreeNumbersAsNumberWritesThem()
+        Dim addin = LoadAddin(5)
+        addin.AppInit()
+        addin.SetNumberPrefix("S#")
+        addin.AddNewNumbers()
+        Dim pres = addin.PowerPointApp.ActivePresentation
+        pres.Slides.Add(6)
+        pres.Slides.Add(7)
         addin.UpdateSlideNumbers()
-        Assert.Equal({"1", "5", "3"}, NumberTexts(addin))
+        Dim s = "S" & Chr(182)
+        Assert.Equal({s & "1", s & "2", s & "3", s & "4", s & "5", s & "6", s & "7"}, NumberTexts(addin))
+
+        addin.GetNumberShape(Slide(addin, 3)).Delete()
+        addin.UpdateSlideNumbers()
+        Assert.Equal(s & "8", NumberTexts(addin)(2))
+        Assert.Equal(9L, addin.GetHighNumber())
     End Sub
 
     <Fact>
@@ -173,15 +184,21 @@ Public Class AddinModuleTests
 
     <Fact>
     Public Sub SortReverseAndRandomizeReorderSlides()
-        Dim addin = Numbered(4)
+        Dim addin = LoadAddin(5)
+        addin.AppInit()
+        addin.SetNumberPrefix("P-")
+        addin.SetNumberSuffix(" /")
+        addin.SetHighNumber(7)
+        addin.AddNewNumbers()
+        Slide(addin, 1).MoveTo(5)
         Slide(addin, 1).MoveTo(4)
-        Slide(addin, 1).MoveTo(3)
+        Dim sorted = {"P-8 /", "P-9 /", "P-10 /", "P-11 /", "P-12 /"}
         Assert.True(addin.SortAsc())
-        Assert.Equal({"1", "2", "3", "4"}, NumberTexts(addin))
+        Assert.Equal(sorted, NumberTexts(addin))
         addin.ReverseOrder()
-        Assert.Equal({"4", "3", "2", "1"}, NumberTexts(addin))
+        Assert.Equal(sorted.Reverse(), NumberTexts(addin))
         addin.RandomizeSlides()
-        Assert.Equal({"1", "2", "3", "4"}, NumberTexts(addin).OrderBy(Function(t) t).ToArray())
+        Assert.Equal(sorted.OrderBy(Function(t) t), NumberTexts(addin).OrderBy(Function(t) t))
     End Sub
 
 End Class

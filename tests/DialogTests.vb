@@ -165,8 +165,7 @@ Public Class DialogTests
         If changed Then PickColour(dlg, dlg.btnColor2, Color.Blue)
         dlg.btnReNumber.PerformClick()
 
-        ' The count starts at the stored high number (3) and moves on at every slide, so slide 3 gets 5.
-        Assert.Equal({"1", "2", "5"}, NumberTexts(addin))
+        Assert.Equal({"1", "2", "3"}, NumberTexts(addin))
         Assert.Equal(If(changed, Color.Blue.ToArgb(), before), addin.GetNumberColor())
         Assert.Equal(ColorTranslator.ToOle(Color.FromArgb(addin.GetNumberColor())), NumberShape(addin, 1).TextFrame.TextRange.Font.Color.RGB)
     End Sub

@@ -150,11 +150,11 @@ Partial Public Class AddinModule
                             End Try
 
                             Dim rg1 = New Regex(My.Resources.NumberingTextPattern)
-                            Dim n1 As Integer = CInt(Val(s1))
-                            Dim n2 As Integer = CInt(Val(s2))
-                            ' Moves slide i one place left when its text sorts before its
-                            ' neighbour's. The slide that was at i-1 then sits at i.
-                            If s1 < s2 Then
+                            Dim n1 As Integer = CInt(Val(rg1.Match(s1).Value))
+                            Dim n2 As Integer = CInt(Val(rg1.Match(s2).Value))
+                            ' Moves slide i one place left when the number in its text is below
+                            ' its neighbour's. The slide that was at i-1 then sits at i.
+                            If n1 < n2 Then
                                 slide1.MoveTo(i - 1)
                             End If
                             ' Lets PowerPoint handle pending messages between moves.

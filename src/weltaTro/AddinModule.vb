@@ -235,16 +235,15 @@ Partial Public Class AddinModule
         Try
             With lPresentation
 
-                ' This starts at the highest number, not one above it, and the counter also
-                ' advances on slides that already carry a number. A gap is filled by position:
-                ' with a high number of 5 and slide 3 unnumbered, slide 3 gets 7.
+                ' The stored high number is the next free one (AddSlideNumber keeps one past the
+                ' number it used), and the counter advances only on numbers added here: with a
+                ' high number of 6 and slides 6 and 7 unnumbered, they get 6 and 7.
                 Dim lStartNumber As Long = GetHighNumber()
 
-                ' The prefix and suffix are used as returned here, whereas AddNewNumbers passes
-                ' them through PrefixSubstitutions.
-                Dim lPrefix As String = GetNumberPrefix()
+                ' Prefix and suffix pass through PrefixSubstitutions, as in AddNewNumbers.
+                Dim lPrefix As String = PrefixSubstitutions(GetNumberPrefix())
 
-                Dim lSuffix As String = GetNumberSuffix()
+                Dim lSuffix As String = PrefixSubstitutions(GetNumberSuffix())
 
                 NumberParms.NumberLength = GetNumberLenght()
                 NumberParms.FontColor = GetNumberColor()
@@ -257,8 +256,8 @@ Partial Public Class AddinModule
                             Dim lSlideNumberShape As PowerPoint.Shape = ShapeTaggedWith(currentSlide, TAG_TYPE, TAG_TYPE_NUMBER)
                             If IsNothing(lSlideNumberShape) Then
                                 AddSlideNumber(currentSlide, lPrefix, lStartNumber, lSuffix)
+                                lStartNumber += 1
                             End If
-                            lStartNumber += 1
                         Finally
                             If currentSlide IsNot Nothing Then Marshal.ReleaseComObject(currentSlide)
                         End Try
