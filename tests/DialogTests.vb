@@ -153,6 +153,25 @@ Public Class DialogTests
         Assert.Equal("P", dlg.txtPrefix2.Text)
     End Sub
 
+    <Fact>
+    Public Sub ReopenedDialogShowsTheEnabledUpdateTab()
+        Dim addin = LoadAddin(2)
+        addin.AppInit()
+        Dim dlg As New NumberBurnerNewR2()
+        Modal(Of NumberBurnerNewR2)(Sub(f)
+                                        Number(f, "", "1", "")
+                                        Answering(DialogResult.No, AddressOf f.btnDelete.PerformClick)
+                                    End Sub, Sub() dlg.ShowDialog())
+        Dim shownTab As TabPage = Nothing
+        AddHandler dlg.Shown, Sub()
+                                  shownTab = dlg.TabControl1.SelectedTab
+                                  dlg.Close()
+                              End Sub
+        dlg.ShowDialog()
+        Assert.Same(dlg.TabPageUpdate, shownTab)
+        Assert.True(shownTab.Enabled)
+    End Sub
+
     <Theory>
     <InlineData(False)>
     <InlineData(True)>

@@ -62,30 +62,13 @@ Public Class NumberBurnerTests
     End Sub
 
     <Fact>
-    Public Sub NewUpdateNumbersNewSlidesInTheCornerNowChosen()
-        Dim addin = LoadAddin(2)
-        Dim dlg = Open(Of NumberBurnerNew)(addin)
-        Number(dlg, 1, dlg.AlignControl1.rbButtomRight, 0.5D, 0.5D)
-        addin.PowerPointApp.ActivePresentation.Slides.Add(3)
-        dlg.AlignControl1.rbTopLeft.Checked = True
-        dlg.edDist1.Value = 1D
-        dlg.edDist2.Value = 1D
-        dlg.btnReNumber.PerformClick()
-
-        ' Which number the new slide gets is UpdateSlideNumbers' rule, tested with the add-in module.
-        Assert.Equal({"1", "2"}, NumberTexts(addin).Take(2))
-        Assert.NotEqual("", NumberTexts(addin)(2))
-        Assert.Equal(72.0!, NumberShape(addin, 3).Left)
-        Assert.Equal(72.0!, NumberShape(addin, 3).Top)
-    End Sub
-
-    <Fact>
-    Public Sub NewUpdateRecoloursAndMovesTheNumbersKeepingTheirFont()
+    Public Sub NewUpdateNumbersNewSlidesAndRecoloursAndMovesAllKeepingTheirFont()
         Dim addin = LoadAddin(2)
         Dim first = Open(Of NumberBurnerNew)(addin)
         first.comboFontSize.Text = "20"
         Number(first, 1, first.AlignControl1.rbButtomRight, 0.5D, 0.5D)
         first.Close()
+        addin.PowerPointApp.ActivePresentation.Slides.Add(3)
         Dim dlg = Open(Of NumberBurnerNew)(addin)
         dlg.btnColor.BackColor = Color.Green
         dlg.AlignControl1.rbTopLeft.Checked = True
@@ -93,7 +76,8 @@ Public Class NumberBurnerTests
         dlg.edDist2.Value = 1D
         dlg.btnReNumber.PerformClick()
 
-        For i As Integer = 1 To 2
+        Assert.Equal({"1", "2", "3"}, NumberTexts(addin))
+        For i As Integer = 1 To 3
             Dim shape = NumberShape(addin, i)
             Assert.Equal(ColorTranslator.ToOle(Color.Green), shape.TextFrame.TextRange.Font.Color.RGB)
             Assert.Equal(20.0!, shape.TextFrame.TextRange.Font.Size)
@@ -177,6 +161,34 @@ Public Class NumberBurnerTests
     End Sub
 
     ' ---- NumberBurnerNew rules ----
+
+    <Fact>
+    Public Sub NewTypedStartKeepsItsDigitsAndMarginItsFraction()
+        Dim addin = LoadAddin(3)
+        Dim dlg = Open(Of NumberBurnerNew)(addin)
+        dlg.AlignControl1.rbTopLeft.Checked = True
+        dlg.txtStartingSlide.Controls.OfType(Of TextBox)().Single().Text = "007"
+        For i As Integer = 1 To 5
+            dlg.edDist1.UpButton()
+        Next
+        dlg.btnNumber.PerformClick()
+
+        Assert.Equal({"007", "008", "009"}, NumberTexts(addin))
+        Assert.Equal("0.5", dlg.edDist1.Text)
+        Assert.Equal(36.0!, NumberShape(addin, 1).Left)
+    End Sub
+
+    <Fact>
+    Public Sub NewBoldAndItalicReachTheNumbers()
+        Dim addin = LoadAddin(1)
+        Dim dlg = Open(Of NumberBurnerNew)(addin)
+        dlg.btnBold.Checked = True
+        dlg.btnItalic.Checked = True
+        Number(dlg, 1, dlg.AlignControl1.rbButtomRight, 0.5D, 0.5D)
+        Dim font = NumberShape(addin, 1).TextFrame.TextRange.Font
+        Assert.Equal(Microsoft.Office.Core.MsoTriState.msoTrue, font.Bold)
+        Assert.Equal(Microsoft.Office.Core.MsoTriState.msoTrue, font.Italic)
+    End Sub
 
     <Fact>
     Public Sub NewZeroStartIsRefusedAndChangesNothing()

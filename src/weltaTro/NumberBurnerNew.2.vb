@@ -43,6 +43,10 @@ Partial Public Class NumberBurnerNew
                 style = style Xor FontStyle.Underline
             End If
 
+            ' ShapeParams keeps Bold and Italic as MsoTriState values: True gives -1, msoTrue.
+            nParms.FontBold = CInt(style.HasFlag(FontStyle.Bold))
+            nParms.FontItalic = CInt(style.HasFlag(FontStyle.Italic))
+
             ' Right alignment is the default; each corner case below sets its own alignment.
             nParms.ParagraphAlignment = 3 'ppParagraphCenter = 2; ppParagraphRight = 3
             nParms.TextBoxVerticalAlignment = 3 'msoAnchorBottom

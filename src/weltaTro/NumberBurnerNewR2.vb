@@ -138,9 +138,10 @@ Public Class NumberBurnerNewR2
         txtSuffix.Text = AddinModule.CurrentInstance.GetNumberSuffix()
     End Sub
     Public Sub EnableRenumberTab()
+        ' Page 1 is enabled before it is selected, or TabControl1_Selecting cancels the switch.
+        TabControl1.TabPages.Item(1).Enabled = True
         Me.TabControl1.SelectedTab = TabPageUpdate
         TabControl1.TabPages.Item(0).Enabled = False
-        TabControl1.TabPages.Item(1).Enabled = True
         txtPrefix2.Text = AddinModule.CurrentInstance.GetNumberPrefix()
         txtSuffix2.Text = AddinModule.CurrentInstance.GetNumberSuffix
         txtSuffix2.Enabled = False

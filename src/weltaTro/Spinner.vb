@@ -148,12 +148,14 @@ Namespace weltaTro
             End If
             If String.IsNullOrWhiteSpace(Me._Unit) Then
                 ' Without a unit, ValueLength is replaced on every update by the length of the
-                ' text shown before this update.
+                ' text shown before this update, and a spinner with a whole step keeps that many
+                ' digits ("007" stays 007); one with a fractional step shows its value as it is.
                 Me._ValLen = Me.Text.Length
                 Vtxt = ""
                 VCalcLen = Me._ValLen
+                If Me.Increment Mod 1 <> 0 Then VCalcLen = 0
                 For IntCnt = 1 To VCalcLen
-                    Vtxt = Vtxt & ""
+                    Vtxt = Vtxt & "0"
                 Next
                 Me.Text = Me.Value.ToString(Vtxt)
             Else
