@@ -355,8 +355,12 @@ Public Class DialogTests
                        Dim height = f.Height
                        find("textBox1").Text = "Name"
                        find("textBox2").Text = key
+                       ' Under Mono a modal form starts closing as soon as its DialogResult is set.
+                       Dim closing As Boolean = False
+                       AddHandler f.FormClosing, Sub() closing = True
                        CType(find("buttonOK"), Button).PerformClick()
                        CType(find("buttonOK"), Button).PerformClick()
+                       Assert.False(closing)
                        Assert.Equal(DialogResult.None, f.DialogResult)
                        Assert.True(find("panelErr").Visible)
                        Assert.StartsWith(message, find("labelErrText").Text)

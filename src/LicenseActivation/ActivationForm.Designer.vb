@@ -132,7 +132,6 @@ Partial Class ActivationForm
         'buttonOK
         '
         Me.buttonOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.buttonOK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.buttonOK.Enabled = False
         Me.buttonOK.Location = New System.Drawing.Point(186, 123)
         Me.buttonOK.Name = "buttonOK"

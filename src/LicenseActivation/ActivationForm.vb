@@ -53,8 +53,8 @@ Partial Class ActivationForm
         ' service.
         If Not CryptoLicense.IsSerial(textBox2.Text.Trim) Then
             gotoKeyFieldAndColorTxt("The license key you entered is not valid.", "click here for info")
-            ' buttonOK has DialogResult OK, so the form would close after this handler; None keeps
-            ' the dialog open to show the error.
+            ' Only a saved licence sets DialogResult OK and closes the dialog; None keeps it open to
+            ' show the error.
             DialogResult = System.Windows.Forms.DialogResult.None
             Exit Sub
         End If
@@ -125,6 +125,7 @@ Partial Class ActivationForm
                 End If
                 license.Save()
                 license.Dispose()
+                DialogResult = System.Windows.Forms.DialogResult.OK
                 Exit Sub
             End If
         Else

@@ -271,7 +271,7 @@ Partial Public Class AddinModule
     End Function
 
     Public Sub ShowHelp()
-        System.Diagnostics.Process.Start(Path.Combine(Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location), "http://www.helpdesk.example/Contact"))
+        System.Diagnostics.Process.Start("http://www.helpdesk.example/Contact")
 
     End Sub
 
