@@ -1,7 +1,5 @@
 Imports Microsoft.Office.Core
 Imports PowerPoint = Microsoft.Office.Interop.PowerPoint
-Imports System.IO
-Imports System.Reflection
 Imports System.Runtime.InteropServices
 
 Namespace weltaTro
