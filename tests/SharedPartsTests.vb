@@ -47,6 +47,7 @@ Public Class SharedPartsTests
         Assert.Equal("BT_Movie_Intro Clip 01.mp4", fromFile.movieName)
         Assert.Equal("Intro Clip", fromFile.movieNameNoNumber)
         Assert.Equal("BT_Movie_IntroClip01", fromFile.movieString)
+        Assert.Equal("BT_Movie_IntroClip01", New MovieName(New FileInfo("Intro Clip 01")).movieString)
 
         ' A first part "_" marks a disabled clip and is left out of the name.
         Dim fromString As New MovieName("_ My.Clip 02 3")

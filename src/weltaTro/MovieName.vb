@@ -32,7 +32,7 @@ Public Class MovieName
         Next
         ' Drops the trailing space left by the loop above.
         movieName = movieName.Substring(0, movieName.Length - 1)
-        movieString = movieString.Replace(extension.Replace(".", "_"), "")
+        If extension <> "" Then movieString = movieString.Replace(extension.Replace(".", "_"), "")
     End Sub
 
     Public Sub New(cfileName As String)

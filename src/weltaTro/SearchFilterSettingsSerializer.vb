@@ -39,7 +39,7 @@ Public Class SearchFilterSettingsSerializer
     Public Function SaveSettings(pFilter As SearchFilterSettings) As Boolean
 
         'options for file
-        Dim fs As System.IO.FileStream
+        Dim fs As System.IO.FileStream = Nothing
         Dim xs As XmlSerializer = New XmlSerializer(GetType(SearchFilterSettings))
         Try
             ' FileMode.Create empties an existing file before writing, so a failed write can leave
@@ -52,6 +52,8 @@ Public Class SearchFilterSettingsSerializer
                 MsgBox("There occured an error while saving your settings. Your filters will not be usable", vbExclamation + vbOKOnly, BTApplicationTitle)
             End If
             Return False
+        Finally
+            If fs IsNot Nothing Then fs.Close()
         End Try
 
         Return True
@@ -66,7 +68,7 @@ Public Class SearchFilterSettingsSerializer
         Dim Filter As SearchFilterSettings
 
         'options for file
-        Dim fs As System.IO.FileStream
+        Dim fs As System.IO.FileStream = Nothing
         Dim xs As XmlSerializer = New XmlSerializer(GetType(SearchFilterSettings))
         Try
             fs = System.IO.File.Open(filename, System.IO.FileMode.Open)
@@ -80,6 +82,8 @@ Public Class SearchFilterSettingsSerializer
             End If
             ' Any failure, including a missing file, returns Nothing. Callers must check for it.
             Return Nothing
+        Finally
+            If fs IsNot Nothing Then fs.Close()
         End Try
         Return Filter
     End Function
