@@ -103,6 +103,12 @@ Public Class NumberBurnerTests
         Dim addin = LoadAddin(1)
         Dim dlg = Open(Of NumberBurnerNew)(addin)
         Dim family = FontFamily.Families.Last().Name
+        ' The font list draws its edit area with index -1 while no item is selected.
+        Using bitmap As New Bitmap(100, 20), g = Graphics.FromImage(bitmap)
+            For Each index In {-1, 0}
+                GetType(ComboBox).GetMethod("OnDrawItem", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dlg.comboFonts, {New DrawItemEventArgs(g, dlg.Font, New Rectangle(0, 0, 100, 20), index, DrawItemState.None)})
+            Next
+        End Using
         dlg.comboFonts.Text = family
         dlg.comboFontSize.Text = "20"
         dlg.btnBold.Checked = True

@@ -751,12 +751,14 @@ Partial Public Class AddinModule
 
                     '*** Delete the shape
                     oShp.Delete()
+                    Marshal.ReleaseComObject(oShp)
 
                     ' Leaving the loop right after Delete keeps it from reading past the shifted
                     ' collection, because Count was read once before the shapes were renumbered.
                     ' Only the first shape whose name starts with the prefix is removed.
                     Exit For
                 End If
+                Marshal.ReleaseComObject(oShp)
             Next
         Finally
             If oShps IsNot Nothing Then

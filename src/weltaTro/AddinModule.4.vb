@@ -235,7 +235,9 @@ Partial Public Class AddinModule
                     ' positions.
                     i = CInt(Int((iSlidesTotal - 1 + 1) * Rnd() + 1))
                     j = CInt(Int((iSlidesTotal - 1 + 1) * Rnd() + 1))
-                    slides.Item(i).MoveTo(j)
+                    Dim slide As PowerPoint.Slide = slides.Item(i)
+                    slide.MoveTo(j)
+                    Marshal.ReleaseComObject(slide)
                 Next k
             Finally
                 If slides IsNot Nothing Then Marshal.ReleaseComObject(slides)

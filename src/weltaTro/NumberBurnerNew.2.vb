@@ -49,7 +49,7 @@ Partial Public Class NumberBurnerNew
 
             ' Right alignment is the default; each corner case below sets its own alignment.
             nParms.ParagraphAlignment = 3 'ppParagraphCenter = 2; ppParagraphRight = 3
-            nParms.TextBoxVerticalAlignment = 3 'msoAnchorBottom
+            nParms.TextBoxVerticalAlignment = 4 'msoAnchorBottom
             nParms.TextBoxHeight = 16
             nParms.TextBoxWidth = 250
 

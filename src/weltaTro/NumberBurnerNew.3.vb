@@ -5,6 +5,8 @@ Partial Public Class NumberBurnerNew
     Private Sub DrawFontItem(sender As Object, e As DrawItemEventArgs) Handles comboFonts.DrawItem
         e.DrawBackground()
         If (e.State And DrawItemState.Focus) <> 0 Then e.DrawFocusRectangle()
+        ' With no item selected the edit area is drawn with index -1, which has no font name.
+        If e.Index < 0 Then Return
 
         Dim brush As Brush = Nothing
         Try
@@ -20,10 +22,11 @@ Partial Public Class NumberBurnerNew
 
             FontName = CStr(comboFonts.Items(e.Index))
             fntFamily = New FontFamily(FontName)
-            fnt = New Font(fntFamily, FontSize)
+            fnt = comboFonts.Font
 
             ' Each family is previewed in its first available face of regular, bold or italic, so
-            ' families without a regular face are still drawn.
+            ' families without a regular face are still drawn; one with none of them is shown in the
+            ' combo's own font.
             If fntFamily.IsStyleAvailable(FontStyle.Regular) Then
                 fnt = New Font(fntFamily, FontSize, FontStyle.Regular)
             ElseIf fntFamily.IsStyleAvailable(FontStyle.Bold) Then
@@ -39,6 +42,8 @@ Partial Public Class NumberBurnerNew
             rect.Size = New Size(CInt(sizeNeeded.Width), CInt(sizeNeeded.Height))
 
             e.Graphics.DrawString(FontName, fnt, brush, rect)
+            If fnt IsNot comboFonts.Font Then fnt.Dispose()
+            fntFamily.Dispose()
 
         Finally
             If brush IsNot Nothing Then brush.Dispose()
@@ -146,10 +151,10 @@ Partial Public Class NumberBurnerNew
         Return String.Format(FontSizeDescription,
                              comboFonts.Text,
                              comboFontSize.Text,
-                             If(btnBold.Checked, BoldDescription, "") & ", " &
-                             If(btnItalic.Checked, ItalicDescription, "") & ", " &
-                             If(btnUnderline.Checked, UnderlineDescription, "") & ", " &
-                             If(btnStrikeout.Checked, StrikethroughDescription, ""))
+                             String.Join(", ", {If(btnBold.Checked, BoldDescription, ""),
+                             If(btnItalic.Checked, ItalicDescription, ""),
+                             If(btnUnderline.Checked, UnderlineDescription, ""),
+                             If(btnStrikeout.Checked, StrikethroughDescription, "")}.Where(Function(s) s <> ""))).TrimEnd(","c, " "c)
     End Function
 
     Private Sub UpdateAlignPanelDescription(sender As System.Object, e As System.EventArgs) Handles ExpPanelAlignment.ExpandedChanged
