@@ -77,6 +77,36 @@ Public Class ModalSelectTests
     End Sub
 
     <Fact>
+    Public Sub DisposedSubclassLeavesTheChainToAHookAboveThatAdoptsItAndElseRestores()
+        Using form As New Form()
+            ' The window's own procedure.
+            NativeMethods.NativeMethods.M0Z2ktRD14(form.Handle, -4, New NativeMethods.NativeMethods.WindowProcDelegate(Function(h, m, w, l) IntPtr.Zero))
+            Dim original = NativeMethods.NativeMethods.GetWindowLong(form.Handle, -4)
+            For Each aboveIsSubclass In {True, False}
+                Dim own As New WindowSubclassing.WindowSubclass() With {.Handle = form.Handle}
+                Dim ownProc = NativeMethods.NativeMethods.GetWindowLong(form.Handle, -4)
+                Dim above As WindowSubclassing.WindowSubclass = Nothing
+                If aboveIsSubclass Then
+                    above = New WindowSubclassing.WindowSubclass() With {.Handle = form.Handle}
+                Else
+                    ' A foreign hook that passes every message on to the procedure it replaced.
+                    NativeMethods.NativeMethods.M0Z2ktRD14(form.Handle, -4, New NativeMethods.NativeMethods.WindowProcDelegate(
+                        Function(h, m, w, l) NativeMethods.NativeMethods.pIX2fmcthO(ownProc, h, m, w, l)))
+                End If
+                Dim aboveProc = NativeMethods.NativeMethods.GetWindowLong(form.Handle, -4)
+                own.Dispose()
+                ' A subclass above adopts the saved procedure and stays; a foreign one is cut off.
+                Assert.Equal(If(aboveIsSubclass, aboveProc, original), NativeMethods.NativeMethods.GetWindowLong(form.Handle, -4))
+                If above IsNot Nothing Then
+                    Assert.Equal(original, CType(above.GetType().GetField("_originalWndProc", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(above), IntPtr))
+                    above.Dispose()
+                    Assert.Equal(original, NativeMethods.NativeMethods.GetWindowLong(form.Handle, -4))
+                End If
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BoundsKeepEdgesAndWindowInfoReadsTheMonitor()
         Dim bounds = NativeConverter.FromRectangle(New Rectangle(10, 20, 100, 50))
         Assert.Equal({10, 20, 110, 70}, {bounds.QoBlAr0FCG, bounds.MXnlCP2EPh, bounds.axjlweYO7H, bounds.eeTlXZGfNa})

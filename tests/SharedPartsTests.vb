@@ -294,6 +294,14 @@ Public Class SharedPartsTests
                     control.DrawToBitmap(bitmap, New Rectangle(Point.Empty, bitmap.Size))
                 End Using
             Next
+            ' Without visual styles the tab control still paints.
+            Dim styles = Application.VisualStyleState
+            Application.VisualStyleState = VisualStyles.VisualStyleState.NoneEnabled
+            Try
+                tabs.DrawToBitmap(New Bitmap(tabs.Width, tabs.Height), New Rectangle(Point.Empty, tabs.Size))
+            Finally
+                Application.VisualStyleState = styles
+            End Try
             Assert.True(main.Visible)
             Assert.NotNull(DPIImages.GroupOpenButton)
             Assert.NotNull(DPIImages.GroupCloseButton)
@@ -320,6 +328,13 @@ Public Class SharedPartsTests
                 setStyle(False, False, False)
                 Assert.Equal(Color.Yellow.ToArgb(), Pixel(button, 20, 10))
                 Assert.Equal(Styles.ButtonBorderColorDisabled.ToArgb(), Pixel(button, 0, 0))
+                ' Hovered, a button with no highlighted image still shows its image.
+                setStyle(False, False, True)
+                Dim image As New Bitmap(8, 8)
+                Graphics.FromImage(image).Clear(Color.Blue)
+                CallByName(button, "Image", CallType.Let, image)
+                Raise(button, "OnMouseEnter", EventArgs.Empty)
+                Assert.Equal(Color.Blue.ToArgb(), Pixel(button, 20, 10))
             Next
         End Using
     End Sub
@@ -343,7 +358,9 @@ Public Class SharedPartsTests
             Raise(list.Controls(0), "OnCellClick", New DataGridViewCellEventArgs(0, 2))
             Assert.Equal({"2", "c", "1"}, {CStr(dropDown.SelectedIndex), dropDown.Text, CStr(commits)})
 
+            Dim first = list
             list = openList()
+            Assert.True(first.IsDisposed)
             Assert.Equal(2, list.SelectedIndex)
             list.SelectedIndex = 0
             Raise(list.Controls(0), "OnKeyDown", New KeyEventArgs(Keys.Escape))
@@ -418,6 +435,17 @@ Public Class SharedPartsTests
             Assert.Equal(1, changes)
             Assert.Equal("More", panel.Description)
         End Using
+        ' At 144 DPI a new panel keeps its designed height as the default and is scaled once.
+        Dim dpi = GetType(DPIUtils).GetField("Instance", BindingFlags.NonPublic Or BindingFlags.Static)
+        Dim saved = dpi.GetValue(Nothing)
+        dpi.SetValue(Nothing, 144.0F)
+        Try
+            Using scaled As New ExpandablePanel()
+                Assert.Equal({133, 200}, {scaled.DefaultHeight, scaled.Height})
+            End Using
+        Finally
+            dpi.SetValue(Nothing, saved)
+        End Try
     End Sub
 
     <Fact>

@@ -94,7 +94,9 @@ Friend Class WindowSubclass
 		Dim handled As Boolean
 		Dim hookResult, postResult As IntPtr
 		handled = False
-		If msg = Me._subclassMessage Then
+		' Our own unhook message, passed back down by a hook above that forwards what it does not
+		' know, carries our own saved procedure: it is not answered with 99, so the restore runs.
+		If msg = Me._subclassMessage AndAlso NotEqual(wParam, Me._originalWndProc) Then
 			' A hook we chained onto is removing itself and hands over the procedure it had
 			' replaced. Calling that from now on drops it from the chain.
 			Me._originalWndProc = wParam

@@ -249,7 +249,7 @@ Public Class BaseButton
         End If
 
         'determine the size and location of the image
-        If Me.IsMouseOver Then
+        If Me.IsMouseOver AndAlso Me.HighlitedImage IsNot Nothing Then
             If Me.HighlitedImage IsNot Nothing Then
                 'the size of the picture
                 Dim imageSize As Size = Me.HighlitedImage.Size
@@ -316,10 +316,10 @@ Public Class BaseButton
 
         If Me.Focused Then
             ControlPaint.DrawFocusRectangle(e.Graphics, New Rectangle( _
-                e.ClipRectangle.X + 2, _
-                e.ClipRectangle.Y + 2, _
-                e.ClipRectangle.Width - 4, _
-                e.ClipRectangle.Height - 4))
+                displayRect.X + 2, _
+                displayRect.Y + 2, _
+                displayRect.Width - 4, _
+                displayRect.Height - 4))
         End If
     End Sub
 

@@ -121,7 +121,7 @@ Namespace weltaTro
             If (Me.Items.Contains(item)) Then
                 ' item is already part of the list
                 Return False
-            ElseIf (Me.Items.Count = Me.CountStoredItems) Then
+            ElseIf (Me.Items.Count >= Me.CountStoredItems) Then
                 ' We've already hit the capacity allowed, so remove the last item from the list
                 Me.Items.RemoveAt(Me.Items.Count - 1)
             End If

@@ -23,7 +23,7 @@ Public Class ExpandablePanel
         RaiseEvent(ByVal sender As Object, ByVal e As EventArgs)
             ' Each handler runs in its own Try, so an exception from one listener is swallowed and
             ' the remaining listeners still run.
-            For Each handler As EventHandler(Of EventArgs) In expandedChangedHandlers
+            For Each handler As EventHandler(Of EventArgs) In expandedChangedHandlers.ToArray()
                 Try
                     handler.Invoke(sender, e)
                 Catch ex As Exception
@@ -112,7 +112,7 @@ Public Class ExpandablePanel
 
     Public Sub New()
 		InitializeComponent()
-		DefaultHeight = DPIUtils.GetSizeFromDpiInt(Height)
+		DefaultHeight = Height
 	End Sub
 
 #Region "Methods"

@@ -45,7 +45,8 @@ Public Class TabControl
 
 	#Region "private implementation"
 	Friend Sub DrawTabs(ByVal e As Graphics)
-		If Not Me.Visible Then Return
+		' Without visual styles the renderers below cannot be made, so nothing is drawn.
+		If Not Me.Visible OrElse Not VisualStyleRenderer.IsSupported Then Return
 
 		Dim renderer As New VisualStyleRenderer(VisualStyleElement.Tab.Pane.Normal)
 
@@ -134,6 +135,7 @@ Public Class TabControl
 			e.DrawString(page.Text, Me.Font, unSelectedTextBrush, currentTextRect, stringFormat)
 			unSelectedTextBrush.Dispose()
 		End If
+		stringFormat.Dispose()
 
 	End Sub
 

@@ -266,7 +266,7 @@ Namespace weltaTro.CustomControls
             End If
 
             ' draw image
-            If Highlited Then
+            If Highlited AndAlso Not Me.HighlitedImage Is Nothing Then
                 If Not Me.HighlitedImage Is Nothing Then
                     ' set image
                     Dim size As Size = Me.HighlitedImage.Size
@@ -323,7 +323,7 @@ Namespace weltaTro.CustomControls
 
             If Me.Focused Then
                 ' The 2-pixel inset keeps the focus frame inside the 1-pixel border.
-                ControlPaint.DrawFocusRectangle(e.Graphics, New Rectangle(e.ClipRectangle.X + 2, e.ClipRectangle.Y + 2, e.ClipRectangle.Width - 4, e.ClipRectangle.Height - 4))
+                ControlPaint.DrawFocusRectangle(e.Graphics, New Rectangle(dr.X + 2, dr.Y + 2, dr.Width - 4, dr.Height - 4))
             End If
 
 #End Region

@@ -211,10 +211,10 @@ Namespace weltaTro.CustomControls
             img = Nothing
 
             If Me.Focused Then
-                ControlPaint.DrawFocusRectangle(e.Graphics, New Rectangle(e.ClipRectangle.X + 1, _
-                                             e.ClipRectangle.Y + 1, _
-                                             e.ClipRectangle.Width - 2, _
-                                             e.ClipRectangle.Height - 2))
+                ControlPaint.DrawFocusRectangle(e.Graphics, New Rectangle(ClientRectangle.X + 1, _
+                                             ClientRectangle.Y + 1, _
+                                             ClientRectangle.Width - 2, _
+                                             ClientRectangle.Height - 2))
             End If
         End Sub
 
@@ -239,6 +239,8 @@ Namespace weltaTro.CustomControls
         End Sub
 
         Private Sub ShowDropDown()
+            ' The previous menu is disposed with its host and panel before new ones are built.
+            If dropDownMenu IsNot Nothing Then dropDownMenu.Dispose()
             DroppedDown = True
             panel = New FieldsMenuPanel()
             panel.ItemSize = DPIUtils.GetSizeFromDpiInt(20)

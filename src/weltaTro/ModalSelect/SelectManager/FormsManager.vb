@@ -98,7 +98,7 @@ Public Class FormsManager
     Protected Overrides Sub Dispose(disposing As Boolean)
         ' The flag makes a second Dispose skip the release steps and only call the base class.
         If Not _isDisposed Then
-            _messageHook.AddHook(New WindowProcDelegate(AddressOf HookProxy))
+            _messageHook.RemoveHook(New WindowProcDelegate(AddressOf HookProxy))
             _messageHook.Dispose()
             _messageHook = Nothing
 
