@@ -32,7 +32,7 @@ Public Class AlignControl
         End RemoveHandler
         RaiseEvent(sender As Object, e As AlignEventArgs)
             ' An exception from one handler is swallowed so that the remaining handlers still run.
-            For Each handler As EventHandler(Of AlignEventArgs) In alignStateOnHandlers
+            For Each handler As EventHandler(Of AlignEventArgs) In alignStateOnHandlers.ToArray()
                 Try
                     handler.Invoke(sender, e)
                 Catch ex As Exception
@@ -52,7 +52,7 @@ Public Class AlignControl
             End If
         End RemoveHandler
         RaiseEvent(sender As Object, e As AlignEventArgs)
-            For Each handler As EventHandler(Of AlignEventArgs) In alignStateOffHandlers
+            For Each handler As EventHandler(Of AlignEventArgs) In alignStateOffHandlers.ToArray()
                 Try
                     handler.Invoke(sender, e)
                 Catch ex As Exception

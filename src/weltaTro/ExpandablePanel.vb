@@ -205,7 +205,7 @@ Public Class ExpandablePanel
 	End Sub
 
 	Private Sub buttonExpand_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles buttonExpand.Paint
-		If Me.panelHeader.Focused Then ControlPaint.DrawFocusRectangle(e.Graphics, e.ClipRectangle)
+		If Me.panelHeader.Focused Then ControlPaint.DrawFocusRectangle(e.Graphics, buttonExpand.ClientRectangle)
 	End Sub
 
 	Private Sub panelHeader_PreviewKeyDown(ByVal sender As Object, ByVal e As PreviewKeyDownEventArgs) Handles panelHeader.PreviewKeyDown
