@@ -80,7 +80,7 @@ Public Class ModalSelectTests
     Public Sub DisposedSubclassLeavesTheChainToAHookAboveThatAdoptsItAndElseRestores()
         Using form As New Form()
             ' The window's own procedure.
-            NativeMethods.NativeMethods.M0Z2ktRD14(form.Handle, -4, New NativeMethods.NativeMethods.WindowProcDelegate(Function(h, m, w, l) IntPtr.Zero))
+            NativeMethods.NativeMethods.SetWindowLongPtr(form.Handle, -4, New NativeMethods.NativeMethods.WindowProcDelegate(Function(h, m, w, l) IntPtr.Zero))
             Dim original = NativeMethods.NativeMethods.GetWindowLong(form.Handle, -4)
             For Each aboveIsSubclass In {True, False}
                 Dim own As New WindowSubclassing.WindowSubclass() With {.Handle = form.Handle}
@@ -90,8 +90,8 @@ Public Class ModalSelectTests
                     above = New WindowSubclassing.WindowSubclass() With {.Handle = form.Handle}
                 Else
                     ' A foreign hook that passes every message on to the procedure it replaced.
-                    NativeMethods.NativeMethods.M0Z2ktRD14(form.Handle, -4, New NativeMethods.NativeMethods.WindowProcDelegate(
-                        Function(h, m, w, l) NativeMethods.NativeMethods.pIX2fmcthO(ownProc, h, m, w, l)))
+                    NativeMethods.NativeMethods.SetWindowLongPtr(form.Handle, -4, New NativeMethods.NativeMethods.WindowProcDelegate(
+                        Function(h, m, w, l) NativeMethods.NativeMethods.CallWindowProc(ownProc, h, m, w, l)))
                 End If
                 Dim aboveProc = NativeMethods.NativeMethods.GetWindowLong(form.Handle, -4)
                 own.Dispose()
@@ -109,22 +109,22 @@ Public Class ModalSelectTests
     <Fact>
     Public Sub BoundsKeepEdgesAndWindowInfoReadsTheMonitor()
         Dim bounds = NativeConverter.FromRectangle(New Rectangle(10, 20, 100, 50))
-        Assert.Equal({10, 20, 110, 70}, {bounds.QoBlAr0FCG, bounds.MXnlCP2EPh, bounds.axjlweYO7H, bounds.eeTlXZGfNa})
+        Assert.Equal({10, 20, 110, 70}, {bounds.left, bounds.top, bounds.right, bounds.bottom})
         Assert.Equal(New Rectangle(10, 20, 100, 50), NativeConverter.ToRectangle(bounds))
         Assert.Equal({100, 50}, {NativeConverter.GetWidth(bounds), NativeConverter.GetHeight(bounds)})
-        Dim swapped As New NativeBounds With {.QoBlAr0FCG = 110, .MXnlCP2EPh = 70, .axjlweYO7H = 10, .eeTlXZGfNa = 20}
+        Dim swapped As New NativeBounds With {.left = 110, .top = 70, .right = 10, .bottom = 20}
         Assert.Equal(New Rectangle(110, 70, -100, -50), NativeConverter.ToRectangle(swapped))
 
         Using form As New Form()
             form.Show()
             Dim info = WindowInfo.FindByHandle(form.Handle)
-            Assert.Equal(Screen.PrimaryScreen.Bounds, info.GetWindowBounds())
-            Assert.Equal(Screen.PrimaryScreen.WorkingArea, info.GetClientBounds())
-            Assert.True(info.GetIsVisible())
+            Assert.Equal(Screen.PrimaryScreen.Bounds, info.GetBounds())
+            Assert.Equal(Screen.PrimaryScreen.WorkingArea, info.GetWorkArea())
+            Assert.True(info.GetIsPrimary())
         End Using
         ' A rectangle off every screen falls to the nearest monitor.
         Dim far = WindowInfo.CreateFromBounds(New Rectangle(-100000, -100000, 10, 10))
-        Assert.Equal(Screen.PrimaryScreen.Bounds, far.GetWindowBounds())
+        Assert.Equal(Screen.PrimaryScreen.Bounds, far.GetBounds())
     End Sub
 
 End Class

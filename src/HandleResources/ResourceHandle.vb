@@ -11,24 +11,24 @@ Partial Friend Class ResourceHandle
 	End Sub
 
 	Public Sub New(ByVal appHandle As IntPtr)
-		Abort()
+		RunStartup()
 		InitializeInstance(Me)
 		SetHandle(appHandle)
 	End Sub
 
-	Public Sub ApplyFlag(ByVal bInitializeWithDefaults As Boolean)
-		NativeMethods.NativeMethods.EnableWindow(GetHandle(), bInitializeWithDefaults)
+	Public Sub Enable(ByVal enabled As Boolean)
+		NativeMethods.NativeMethods.EnableWindow(GetHandle(), enabled)
 	End Sub
 
-	Friend Sub ApplyToHandle(ByVal bInitializeDynamicallyAddedCommand As Boolean)
-		Dim commandHandle As IntPtr = LoadResource()
+	Friend Sub EnableRibbon(ByVal enabled As Boolean)
+		Dim ribbonHandle As IntPtr = FindRibbonWindow()
 
-		If HandlesDiffer(commandHandle, IntPtr.Zero) Then
-			NativeMethods.NativeMethods.EnableWindow(commandHandle, bInitializeDynamicallyAddedCommand)
+		If HandlesDiffer(ribbonHandle, IntPtr.Zero) Then
+			NativeMethods.NativeMethods.EnableWindow(ribbonHandle, enabled)
 		End If
 	End Sub
 
-	Friend Function LoadResource() As IntPtr
+	Friend Function FindRibbonWindow() As IntPtr
 		Dim subCommands As String = String.Empty
 
 		Return FindChildWindow(GetHandle(), CStr(GetResourceObject(14004)), subCommands, False)
@@ -98,7 +98,7 @@ Partial Friend Class ResourceHandle
 		Return False
 	End Function
 
-	Friend Shared Sub Abort()
+	Friend Shared Sub RunStartup()
 		AddinHost.StartupRunner.Run()
 	End Sub
 
@@ -106,8 +106,8 @@ Partial Friend Class ResourceHandle
 		Return object1 <> object2
 	End Function
 
-	Friend Shared Function GetResourceObject(ByVal a As Integer) As Object
-		Return ResourceStrings.StringResources.GetString(a)
+	Friend Shared Function GetResourceObject(ByVal id As Integer) As Object
+		Return ResourceStrings.StringResources.GetString(id)
 	End Function
 
 	Friend Shared Function BuilderToString(ByVal stringBuilder As Object) As Object

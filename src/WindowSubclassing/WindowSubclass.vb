@@ -14,7 +14,7 @@ Friend Class WindowSubclass
 		Me._windowHandle = IntPtr.Zero
 		' The field keeps this delegate reachable for as long as the window may still call it.
 		_wndProcDelegate = New NativeMethods.NativeMethods.WindowProcDelegate(AddressOf WndProc)
-		Me._subclassMessage = NativeMethods.NativeMethods.QG32LKpK6Y(DirectCast(GetResourceString(14188), String))
+		Me._subclassMessage = NativeMethods.NativeMethods.RegisterWindowMessage(DirectCast(GetResourceString(14188), String))
 	End Sub
 
 	Friend Overridable Sub Dispose()
@@ -29,7 +29,7 @@ Friend Class WindowSubclass
 		Set(ByVal value As IntPtr)
 			If NotEqual(value, Me._windowHandle) Then
 				' Zero is always accepted so that the window can be released.
-				If NativeMethods.NativeMethods.aP02o3iMR4(value) OrElse Equal(value, IntPtr.Zero) Then
+				If NativeMethods.NativeMethods.IsWindow(value) OrElse Equal(value, IntPtr.Zero) Then
 					Subclass(value)
 					' This is set after Subclass, because Subclass still needs the old handle to
 					' unhook the previous window.
@@ -40,7 +40,7 @@ Friend Class WindowSubclass
 	End Property
 
 	Friend Function CallOriginalWndProc(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
-		Return NativeMethods.NativeMethods.pIX2fmcthO(Me._originalWndProc, hWnd, msg, wParam, lParam)
+		Return NativeMethods.NativeMethods.CallWindowProc(Me._originalWndProc, hWnd, msg, wParam, lParam)
 	End Function
 
 	Protected Sub Subclass(ByVal hWnd As System.IntPtr)
@@ -55,7 +55,7 @@ Friend Class WindowSubclass
 					' Another hook now sits above ours, so ask it to adopt our saved procedure. A
 					' reply of 99 means it did, and restoring ours would cut that hook out of the
 					' chain.
-					If Equal(NativeMethods.NativeMethods.pIX2fmcthO(currentProc, Me._windowHandle, Me._subclassMessage, Me._originalWndProc, IntPtr.Zero), New IntPtr(99)) Then
+					If Equal(NativeMethods.NativeMethods.CallWindowProc(currentProc, Me._windowHandle, Me._subclassMessage, Me._originalWndProc, IntPtr.Zero), New IntPtr(99)) Then
 						restore = False
 					End If
 				End If
@@ -76,10 +76,10 @@ Friend Class WindowSubclass
 	Protected Sub Unsubclass(ByVal hWnd As IntPtr)
 		If NotEqual(Me._windowHandle, IntPtr.Zero) Then
 			If NotEqual(Me._originalWndProc, IntPtr.Zero) Then
-				If IsInitialized() Then
+				If IsWindowLongPtrSupported() Then
 					Me.SetWindowLong(Me._windowHandle, -4, Me._originalWndProc)
 				Else
-					NativeMethods.NativeMethods.RwF2qYW8N9(Me._windowHandle, -4, CUInt(Me.ToInt32(Me._originalWndProc)))
+					NativeMethods.NativeMethods.SetWindowLong(Me._windowHandle, -4, CUInt(Me.ToInt32(Me._originalWndProc)))
 				End If
 			End If
 		End If
@@ -104,7 +104,7 @@ Friend Class WindowSubclass
 			Return result
 		End If
 		If Me.PreHandler Is Nothing AndAlso Me.PostHandler Is Nothing Then
-			result = NativeMethods.NativeMethods.pIX2fmcthO(Me._originalWndProc, hWnd, msg, wParam, lParam)
+			result = NativeMethods.NativeMethods.CallWindowProc(Me._originalWndProc, hWnd, msg, wParam, lParam)
 			Return result
 		End If
 		hookResult = IntPtr.Zero
@@ -114,7 +114,7 @@ Friend Class WindowSubclass
 		' Once the pre handler sets handled, neither the original procedure nor the post handler
 		' runs.
 		If Not handled Then
-			hookResult = NativeMethods.NativeMethods.pIX2fmcthO(Me._originalWndProc, hWnd, msg, wParam, lParam)
+			hookResult = NativeMethods.NativeMethods.CallWindowProc(Me._originalWndProc, hWnd, msg, wParam, lParam)
 			If Me.PostHandler IsNot Nothing Then
 				postResult = CType(Me.PostHandler, NativeMethods.NativeMethods.WindowProcCallback).Invoke(hWnd, msg, wParam, lParam, handled)
 				' The post handler's result replaces the original procedure's result only when the
@@ -150,10 +150,10 @@ Friend Class WindowSubclass
 		Return value.ToInt32()
 	End Function
 	Friend Shared Function SetWindowLongPtr(ByVal hWnd As IntPtr, ByVal index As Int32, ByVal newProc As Object) As IntPtr
-		Return NativeMethods.NativeMethods.M0Z2ktRD14(hWnd, index, newProc)
+		Return NativeMethods.NativeMethods.SetWindowLongPtr(hWnd, index, newProc)
 	End Function
-	Friend Shared Function IsInitialized() As Boolean
-		Return NativeMethods.NativeMethods.o7f2Wtjo78()
+	Friend Shared Function IsWindowLongPtrSupported() As Boolean
+		Return NativeMethods.NativeMethods.IsWindowLongPtrSupported()
 	End Function
 End Class
 End Namespace

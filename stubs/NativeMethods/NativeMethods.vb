@@ -15,10 +15,10 @@ Namespace NativeMethods
         ''' <summary>A rectangle by its edges (RECT).</summary>
         <StructLayout(LayoutKind.Sequential)>
         Public Structure NativeBounds
-            Public QoBlAr0FCG As Integer ' left
-            Public MXnlCP2EPh As Integer ' top
-            Public axjlweYO7H As Integer ' right
-            Public eeTlXZGfNa As Integer ' bottom
+            Public left As Integer
+            Public top As Integer
+            Public right As Integer
+            Public bottom As Integer
         End Structure
 
         ''' <summary>A queued message (MSG).</summary>
@@ -34,14 +34,14 @@ Namespace NativeMethods
         <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Auto)>
         Public Structure NativeWindowState
             Public size As Integer
-            Public XvblOcFj7Z As NativeBounds ' monitor bounds
-            Public HS9lT6xdWP As NativeBounds ' work area
-            Public jwklUh3LNw As UInteger ' flags; bit 1 marks the primary monitor
+            Public monitorBounds As NativeBounds
+            Public workArea As NativeBounds
+            Public flags As UInteger ' the lowest bit marks the primary monitor
             <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=32)>
-            Public oT7lhKfaXL As String ' device name
+            Public deviceName As String
 
             ''' <summary>Sets the size field, as the Windows call expects before it fills the rest.</summary>
-            Public Sub H0Sl5Pg4ey()
+            Public Sub SetSize()
                 size = System.Runtime.InteropServices.Marshal.SizeOf(GetType(NativeWindowState))
             End Sub
         End Structure
@@ -111,18 +111,18 @@ Namespace NativeMethods
         End Function
 
         ''' <summary>Monitor information (GetMonitorInfo).</summary>
-        Public Shared Function QIR25p3oL7(hMonitor As IntPtr, ByRef info As NativeWindowState) As Boolean
+        Public Shared Function GetMonitorInfo(hMonitor As IntPtr, ByRef info As NativeWindowState) As Boolean
             Dim screen As Screen = ScreenOf(hMonitor)
             If screen Is Nothing Then Return False
-            info.XvblOcFj7Z = ToBounds(screen.Bounds)
-            info.HS9lT6xdWP = ToBounds(screen.WorkingArea)
-            info.jwklUh3LNw = If(screen.Primary, 1UI, 0UI)
-            info.oT7lhKfaXL = screen.DeviceName
+            info.monitorBounds = ToBounds(screen.Bounds)
+            info.workArea = ToBounds(screen.WorkingArea)
+            info.flags = If(screen.Primary, 1UI, 0UI)
+            info.deviceName = screen.DeviceName
             Return True
         End Function
 
         ''' <summary>The monitor of a window (MonitorFromWindow); flags 0 gives zero for a window not of this process.</summary>
-        Public Shared Function vLJ2BFc8yO(hWnd As IntPtr, flags As UInteger) As IntPtr
+        Public Shared Function MonitorFromWindow(hWnd As IntPtr, flags As UInteger) As IntPtr
             Dim control As Control = ControlOf(hWnd)
             If control IsNot Nothing Then Return MonitorOf(Screen.FromControl(control))
             If flags = 0UI Then Return IntPtr.Zero
@@ -130,8 +130,8 @@ Namespace NativeMethods
         End Function
 
         ''' <summary>The monitor of a rectangle (MonitorFromRect); flags 0 nothing, 1 primary, 2 nearest when none meets it.</summary>
-        Public Shared Function kiP2OHjpRn(bounds As NativeBounds, flags As UInteger) As IntPtr
-            Dim rect As Rectangle = Rectangle.FromLTRB(bounds.QoBlAr0FCG, bounds.MXnlCP2EPh, bounds.axjlweYO7H, bounds.eeTlXZGfNa)
+        Public Shared Function MonitorFromRect(bounds As NativeBounds, flags As UInteger) As IntPtr
+            Dim rect As Rectangle = Rectangle.FromLTRB(bounds.left, bounds.top, bounds.right, bounds.bottom)
             If Not Screen.AllScreens.Any(Function(s) s.Bounds.IntersectsWith(rect)) Then
                 If flags = 0UI Then Return IntPtr.Zero
                 If flags = 1UI Then Return MonitorOf(Screen.PrimaryScreen)
@@ -141,10 +141,10 @@ Namespace NativeMethods
 
         Private Shared Function ToBounds(rect As Rectangle) As NativeBounds
             Dim bounds As New NativeBounds()
-            bounds.QoBlAr0FCG = rect.Left
-            bounds.MXnlCP2EPh = rect.Top
-            bounds.axjlweYO7H = rect.Right
-            bounds.eeTlXZGfNa = rect.Bottom
+            bounds.left = rect.Left
+            bounds.top = rect.Top
+            bounds.right = rect.Right
+            bounds.bottom = rect.Bottom
             Return bounds
         End Function
 
@@ -167,7 +167,7 @@ Namespace NativeMethods
         End Function
 
         ''' <summary>IsWindow: a handle of a window of this process.</summary>
-        Public Shared Function aP02o3iMR4(hWnd As IntPtr) As Boolean
+        Public Shared Function IsWindow(hWnd As IntPtr) As Boolean
             Return NativeWindow.FromHandle(hWnd) IsNot Nothing
         End Function
 
@@ -233,23 +233,23 @@ Namespace NativeMethods
         End Function
 
         ''' <summary>SetWindowLong with a 32-bit value.</summary>
-        Public Shared Function RwF2qYW8N9(hWnd As IntPtr, index As Integer, newValue As UInteger) As IntPtr
+        Public Shared Function SetWindowLong(hWnd As IntPtr, index As Integer, newValue As UInteger) As IntPtr
             Return SetWindowLong(hWnd, index, New IntPtr(CLng(newValue)))
         End Function
 
         ''' <summary>Window long values are kept as IntPtr here, so the pointer-sized path always applies.</summary>
-        Public Shared Function o7f2Wtjo78() As Boolean
+        Public Shared Function IsWindowLongPtrSupported() As Boolean
             Return True
         End Function
 
         ''' <summary>Sets a delegate as a window value (the window procedure at -4); the value stored is its number.</summary>
-        Public Shared Function M0Z2ktRD14(hWnd As IntPtr, index As Integer, procedure As Object) As IntPtr
+        Public Shared Function SetWindowLongPtr(hWnd As IntPtr, index As Integer, procedure As Object) As IntPtr
             If Not _procedures.Contains(procedure) Then _procedures.Add(procedure)
             Return SetWindowLong(hWnd, index, New IntPtr(_procedures.IndexOf(procedure) + 1))
         End Function
 
-        ''' <summary>Calls a procedure set through M0Z2ktRD14; any other procedure value gives zero.</summary>
-        Public Shared Function pIX2fmcthO(procedure As IntPtr, hWnd As IntPtr, msg As UInteger, wParam As IntPtr, lParam As IntPtr) As IntPtr
+        ''' <summary>Calls a procedure set through SetWindowLongPtr; any other procedure value gives zero.</summary>
+        Public Shared Function CallWindowProc(procedure As IntPtr, hWnd As IntPtr, msg As UInteger, wParam As IntPtr, lParam As IntPtr) As IntPtr
             Dim index As Long = procedure.ToInt64() - 1
             If index < 0 OrElse index >= _procedures.Count Then Return IntPtr.Zero
             Dim target As WindowProcDelegate = TryCast(_procedures(CInt(index)), WindowProcDelegate)
@@ -258,7 +258,7 @@ Namespace NativeMethods
         End Function
 
         ''' <summary>RegisterWindowMessage: one number per name (names compared case-insensitively), from &amp;HC000 up.</summary>
-        Public Shared Function QG32LKpK6Y(name As String) As UInteger
+        Public Shared Function RegisterWindowMessage(name As String) As UInteger
             Dim number As UInteger
             If Not _messages.TryGetValue(name, number) Then
                 number = CUInt(&HC000 + _messages.Count)

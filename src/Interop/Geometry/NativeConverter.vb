@@ -7,15 +7,15 @@ Module NativeConverter
     Friend Function ToRectangle(e As NativeMethods.NativeMethods.NativeBounds) As Rectangle
         ' Sizes are edge differences: left 10, right 110 gives width 100; swapped edges give
         ' negative sizes.
-        Return New Rectangle(e.QoBlAr0FCG, e.MXnlCP2EPh, e.axjlweYO7H - e.QoBlAr0FCG, e.eeTlXZGfNa - e.MXnlCP2EPh)
+        Return New Rectangle(e.left, e.top, e.right - e.left, e.bottom - e.top)
     End Function
 
     Friend Function GetWidth(ByVal e As NativeMethods.NativeMethods.NativeBounds) As Integer
-        Return e.axjlweYO7H - e.QoBlAr0FCG
+        Return e.right - e.left
     End Function
 
     Friend Function GetHeight(ByVal e As NativeMethods.NativeMethods.NativeBounds) As Integer
-        Return e.eeTlXZGfNa - e.MXnlCP2EPh
+        Return e.bottom - e.top
     End Function
 
     ''' <summary>
@@ -26,10 +26,10 @@ Module NativeConverter
         Dim Rx As New NativeMethods.NativeMethods.NativeBounds
 
         With Rx
-            .QoBlAr0FCG = e.Left
-            .MXnlCP2EPh = e.Top
-            .axjlweYO7H = e.Right
-            .eeTlXZGfNa = e.Bottom
+            .left = e.Left
+            .top = e.Top
+            .right = e.Right
+            .bottom = e.Bottom
         End With
         Return Rx
 

@@ -1,3 +1,5 @@
+Imports weltaTro.ModalSelect.SelectManager
+
 Namespace Interop.Startup
 Class AppBootstrap
 
@@ -5,7 +7,7 @@ Class AppBootstrap
     ''' Shared fields are initialized once, before this class is first used.
     ''' </summary>
     Friend Shared SentinelHandle As IntPtr = New IntPtr(77)
-    Friend Shared LabelValue As Object = New H56f4AsTwFIs4honCP.NativeWindowHost(Messages.WaitException)
+    Friend Shared WindowHost As NativeWindowHost = New NativeWindowHost(Messages.WaitException)
 
     Public Sub New()
         MyBase.New()

@@ -3,31 +3,31 @@ Imports Interop.Geometry
 
 Namespace Interop.Windowing
 ''' <summary>
-''' Snapshot of one window, read once in the constructor; the setters are private, so the values
+''' Snapshot of one monitor, read once in the constructor; the setters are private, so the values
 ''' never change afterward.
 ''' </summary>
 Class WindowInfo
 
-    Private m_WindowBounds As Rectangle
-    Private m_ClientBounds As Rectangle
+    Private m_Bounds As Rectangle
+    Private m_WorkArea As Rectangle
     Private m_Handle As IntPtr
-    Private m_IsVisible As Boolean
-    Private m_Name As Object
+    Private m_IsPrimary As Boolean
+    Private m_DeviceName As String
 
-    Public Function GetWindowBounds() As Rectangle
-        Return m_WindowBounds
+    Public Function GetBounds() As Rectangle
+        Return m_Bounds
     End Function
 
-    Private Sub SetWindowBounds(value As Rectangle)
-        m_WindowBounds = value
+    Private Sub SetBounds(value As Rectangle)
+        m_Bounds = value
     End Sub
 
-    Public Function GetClientBounds() As Rectangle
-        Return m_ClientBounds
+    Public Function GetWorkArea() As Rectangle
+        Return m_WorkArea
     End Function
 
-    Private Sub SetClientBounds(value As Rectangle)
-        m_ClientBounds = value
+    Private Sub SetWorkArea(value As Rectangle)
+        m_WorkArea = value
     End Sub
 
     Public Function GetHandle() As IntPtr
@@ -38,46 +38,46 @@ Class WindowInfo
         m_Handle = value
     End Sub
 
-    Public Function GetIsVisible() As Boolean
-        Return m_IsVisible
+    Public Function GetIsPrimary() As Boolean
+        Return m_IsPrimary
     End Function
 
-    Private Sub SetIsVisible(value As Boolean)
-        m_IsVisible = value
+    Private Sub SetIsPrimary(value As Boolean)
+        m_IsPrimary = value
     End Sub
 
-    Public Function GetTitle() As String
-        Return DirectCast(m_Name, String)
+    Public Function GetDeviceName() As String
+        Return m_DeviceName
     End Function
 
-    Private Sub SetTitle(value As String)
-        m_Name = value
+    Private Sub SetDeviceName(value As String)
+        m_DeviceName = value
     End Sub
 
-    Public Sub New(hWnd As IntPtr)
+    Public Sub New(hMonitor As IntPtr)
 
-        SetHandle(hWnd)
+        SetHandle(hMonitor)
 
-        Dim FormInfo As New NativeMethods.NativeMethods.NativeWindowState
-        FormInfo.H0Sl5Pg4ey()
-        NativeMethods.NativeMethods.QIR25p3oL7(hWnd, FormInfo)
+        Dim monitorInfo As New NativeMethods.NativeMethods.NativeWindowState
+        monitorInfo.SetSize()
+        NativeMethods.NativeMethods.GetMonitorInfo(hMonitor, monitorInfo)
 
-        SetWindowBounds(NativeConverter.ToRectangle(FormInfo.XvblOcFj7Z))
-        SetClientBounds(NativeConverter.ToRectangle(FormInfo.HS9lT6xdWP))
-        ' Only the lowest bit of the flag field decides visibility; all other bits are ignored.
-        SetIsVisible((FormInfo.jwklUh3LNw And 1UL) > 0UL)
+        SetBounds(NativeConverter.ToRectangle(monitorInfo.monitorBounds))
+        SetWorkArea(NativeConverter.ToRectangle(monitorInfo.workArea))
+        ' Only the lowest bit of the flag field marks the primary monitor; all other bits are ignored.
+        SetIsPrimary((monitorInfo.flags And 1UL) > 0UL)
 
-        ' Keeps only the text after the last path separator, e.g. "C:\Decks\Q1.pptx" becomes
-        ' "Q1.pptx".
-        SetTitle(IO.Path.GetFileName(FormInfo.oT7lhKfaXL))
+        ' Keeps only the device name after the last path separator, e.g. "\\.\DISPLAY1" becomes
+        ' "DISPLAY1".
+        SetDeviceName(IO.Path.GetFileName(monitorInfo.deviceName))
     End Sub
 
     Public Shared Function FindByHandle(hWnd As IntPtr) As WindowInfo
 
-        Dim windowHandle As IntPtr = NativeMethods.NativeMethods.vLJ2BFc8yO(hWnd, 2UI)
-        ' A zero handle means no window was found; callers get Nothing and must check for it.
-        If (windowHandle <> Nothing) Then
-            Return New WindowInfo(windowHandle)
+        Dim monitorHandle As IntPtr = NativeMethods.NativeMethods.MonitorFromWindow(hWnd, 2UI)
+        ' A zero handle means no monitor was found; callers get Nothing and must check for it.
+        If (monitorHandle <> Nothing) Then
+            Return New WindowInfo(monitorHandle)
         End If
 
         Return Nothing
@@ -87,11 +87,11 @@ Class WindowInfo
     Public Shared Function CreateFromBounds(rect As Rectangle) As WindowInfo
 
         Dim rct As NativeMethods.NativeMethods.NativeBounds = NativeConverter.FromRectangle(rect)
-        Dim hWnd As IntPtr = NativeMethods.NativeMethods.kiP2OHjpRn(rct, 2UI)
+        Dim monitorHandle As IntPtr = NativeMethods.NativeMethods.MonitorFromRect(rct, 2UI)
 
-        ' Same rule as FindByHandle: no window found, no object returned.
-        If (hWnd <> Nothing) Then
-            Return New WindowInfo(hWnd)
+        ' Same rule as FindByHandle: no monitor found, no object returned.
+        If (monitorHandle <> Nothing) Then
+            Return New WindowInfo(monitorHandle)
         End If
 
         Return Nothing

@@ -68,7 +68,7 @@ Public Class FormsManager
             ' A zero handle, or a window whose class name differs from LookupString(13952), is
             ' replaced by the ribbon window set's handle, so forms are only ever owned by a
             ' matching window or by that fallback.
-            If ownerHandle = IntPtr.Zero OrElse CStr(NativeMethods.NativeMethods.GetClassName(ownerHandle)) <> LookupString(13952) Then
+            If ownerHandle = IntPtr.Zero OrElse NativeMethods.NativeMethods.GetClassName(ownerHandle) <> LookupString(13952) Then
                 ownerHandle = _ribbonWin32Window.GetHandle()
             End If
             ' Checked again after the fallback, because the fallback can equal the current owner
@@ -154,11 +154,11 @@ Public Class FormsManager
     End Sub
 
     Friend Sub ForwardMessage(windowHandle As IntPtr, notify As Boolean)
-        ' Handles unknown to WindowInfo are ignored, and nothing is sent when notify is False.
-        Dim info As WindowInfo = DirectCast(WindowInfo.FindByHandle(windowHandle), WindowInfo)
+        ' Windows on no known monitor are ignored, and nothing is sent when notify is False.
+        Dim info As WindowInfo = WindowInfo.FindByHandle(windowHandle)
         If info IsNot Nothing Then
             If notify Then
-                DirectCast(AppBootstrap.LabelValue, NativeWindowHost).SendMessage(IntPtr.Zero, New IntPtr(2), info.GetHandle())
+                AppBootstrap.WindowHost.SendMessage(IntPtr.Zero, New IntPtr(2), info.GetHandle())
             End If
         End If
     End Sub
@@ -227,7 +227,7 @@ Public Class FormsManager
 
         ' Besides the activation messages in NewHookProxy, message 33 on a window of the expected
         ' class also makes that window the owner.
-        If msgStruct.message = 33 AndAlso CStr(NativeMethods.NativeMethods.GetClassName(msgStruct.hwnd)) = LookupString(13952) Then
+        If msgStruct.message = 33 AndAlso NativeMethods.NativeMethods.GetClassName(msgStruct.hwnd) = LookupString(13952) Then
             SetOwnerHandle(msgStruct.hwnd)
         End If
 
@@ -265,7 +265,7 @@ Public Class FormsManager
                     NativeMethods.NativeMethods.StyleFlags)
                 Dim isShowing As Boolean = (windowPos.flags And &H40) > 0
                 Dim isHiding As Boolean = (windowPos.flags And &H80) > 0
-                If (isHiding OrElse isShowing) AndAlso CStr(NativeMethods.NativeMethods.GetClassName(hookstruct.hwnd)) = LookupString(13952) Then
+                If (isHiding OrElse isShowing) AndAlso NativeMethods.NativeMethods.GetClassName(hookstruct.hwnd) = LookupString(13952) Then
                     ' A showing window is reported only when bit &H20 is clear.
                     If isShowing AndAlso (windowPos.flags And &H20) = 0 Then
                         _ribbonWin32Window.NotifyWindow(hookstruct.hwnd, True)
@@ -285,7 +285,7 @@ Public Class FormsManager
             Case 134
                 ' Needs both a nonzero low word of wParam and the expected class name, unlike
                 ' message 6, which accepts any window.
-                If (hookstruct.wParam.ToInt32() And 65535) > 0 AndAlso CStr(NativeMethods.NativeMethods.GetClassName(hookstruct.hwnd)) = LookupString(13952) Then
+                If (hookstruct.wParam.ToInt32() And 65535) > 0 AndAlso NativeMethods.NativeMethods.GetClassName(hookstruct.hwnd) = LookupString(13952) Then
                     SetOwnerHandle(hookstruct.hwnd)
                 End If
             Case 528

@@ -35,13 +35,13 @@ Public Class HostWindowSet
 
     Public Sub EnableHost(enabled As Boolean)
         For Each window As ResourceHandle In HostWindows()
-            window.ApplyFlag(enabled)
+            window.Enable(enabled)
         Next
     End Sub
 
     Public Sub EnableRibbon(enabled As Boolean)
         For Each window As ResourceHandle In HostWindows()
-            window.ApplyToHandle(enabled)
+            window.EnableRibbon(enabled)
         Next
     End Sub
 

@@ -1,6 +1,6 @@
 Option Strict On
 
-Namespace H56f4AsTwFIs4honCP
+Namespace weltaTro.ModalSelect.SelectManager
 ''' <summary>
 ''' Kinds of hidden host window; AppBootstrap makes its window with WaitException.
 ''' </summary>
@@ -28,7 +28,7 @@ Public Class NativeWindowHost
         cp.Param = waitException
         CreateHandle(cp)
         _procedure = New NativeMethods.NativeMethods.WindowProcDelegate(AddressOf WindowProc)
-        NativeMethods.NativeMethods.M0Z2ktRD14(Handle, -4, _procedure)
+        NativeMethods.NativeMethods.SetWindowLongPtr(Handle, -4, _procedure)
     End Sub
 
     ''' <summary>
@@ -38,7 +38,7 @@ Public Class NativeWindowHost
     Public Function SendMessage(hwnd As IntPtr, msg As IntPtr, wparam As IntPtr) As IntPtr
         Dim target As IntPtr = If(hwnd = IntPtr.Zero, Handle, hwnd)
         Dim procedure As IntPtr = NativeMethods.NativeMethods.GetWindowLong(target, -4)
-        Return NativeMethods.NativeMethods.pIX2fmcthO(procedure, target, CUInt(msg.ToInt64()), wparam, IntPtr.Zero)
+        Return NativeMethods.NativeMethods.CallWindowProc(procedure, target, CUInt(msg.ToInt64()), wparam, IntPtr.Zero)
     End Function
 
     Private Function WindowProc(hWnd As IntPtr, msg As UInteger, wParam As IntPtr, lParam As IntPtr) As IntPtr
