@@ -225,8 +225,8 @@ Public Class BaseButton
         'draw the border unless it is transparent
         If Me.InternalBorderColor <> Color.Transparent Then
             'set the border color
-            Dim borderColor As SolidBrush = New SolidBrush(Me.InternalBorderColor)
-            Dim borderPen As Pen = New Pen(borderColor, 1)
+            Dim borderBrush As SolidBrush = New SolidBrush(Me.InternalBorderColor)
+            Dim borderPen As Pen = New Pen(borderBrush, 1)
 
             ' DrawRectangle with a 1-pixel pen covers Width+1 pixels. Taking one off keeps the
             ' right and bottom edges inside the control: a 40x20 button gives 0,0,39,19, covering
@@ -236,10 +236,10 @@ Public Class BaseButton
             e.Graphics.DrawRectangle(borderPen, borderRect)
 
             'dispose of the brush
-            If borderColor IsNot Nothing Then
-                borderColor.Dispose()
+            If borderBrush IsNot Nothing Then
+                borderBrush.Dispose()
             End If
-            borderColor = Nothing
+            borderBrush = Nothing
 
             'dispose the borderpen (Disposable object)
             If borderPen IsNot Nothing Then
@@ -301,7 +301,7 @@ Public Class BaseButton
             ' The text box is the whole button, so the text is centred on top of any image.
             Dim textRect As Rectangle = New Rectangle(0, 0, displayRect.Width, displayRect.Height)
 
-            e.Graphics.DrawString(Me.Text, textFont, txtbrush, CType(textRect, RectangleF), textFormat)
+            e.Graphics.DrawString(Me.Text, textFont, txtbrush, textRect, textFormat)
 
             If txtbrush IsNot Nothing Then
                 txtbrush.Dispose()

@@ -56,20 +56,20 @@ Public NotInheritable Class DPIUtils
     ''' The top control keeps its own location and size, and only its descendants are scaled. Each
     ''' call multiplies the current values, so calling it twice on the same form scales twice.
     ''' </summary>
-    Private Shared Sub RelocateDPIManually(ByVal xForm As Object, ByVal changeLocationAndSize As Boolean, ByVal changeTreeSize As Boolean, ByVal parent As Boolean)
-        If xForm Is Nothing Then Exit Sub
+    Private Shared Sub RelocateDPIManually(ByVal currentControl As Object, ByVal changeLocationAndSize As Boolean, ByVal changeTreeSize As Boolean, ByVal isTopControl As Boolean)
+        If currentControl Is Nothing Then Exit Sub
 
-        If Not parent Then
+        If Not isTopControl Then
             If changeLocationAndSize Then
                 ' Child locations are relative to their parent, so scaling both location and size
                 ' keeps the layout proportional.
-                DirectCast(xForm, Control).Location = New Point(DPIUtils.GetSizeFromDpiInt(DirectCast(xForm, Control).Location.X), DPIUtils.GetSizeFromDpiInt(DirectCast(xForm, Control).Location.Y))
-                DirectCast(xForm, Control).Size = New Size(DPIUtils.GetSizeFromDpiInt(DirectCast(xForm, Control).Width), DPIUtils.GetSizeFromDpiInt(DirectCast(xForm, Control).Height))
+                DirectCast(currentControl, Control).Location = New Point(DPIUtils.GetSizeFromDpiInt(DirectCast(currentControl, Control).Location.X), DPIUtils.GetSizeFromDpiInt(DirectCast(currentControl, Control).Location.Y))
+                DirectCast(currentControl, Control).Size = New Size(DPIUtils.GetSizeFromDpiInt(DirectCast(currentControl, Control).Width), DPIUtils.GetSizeFromDpiInt(DirectCast(currentControl, Control).Height))
             End If
         End If
 
         'All children of this container are rescaled recursively
-        For Each ctrl As Control In DirectCast(xForm, Control).Controls
+        For Each ctrl As Control In DirectCast(currentControl, Control).Controls
             RelocateDPIManually(ctrl, changeLocationAndSize, changeTreeSize, False)
         Next
     End Sub
@@ -87,18 +87,17 @@ Public NotInheritable Class DPIUtils
     End Function
 
     Private Shared Function GetAllControls(e As Object) As List(Of Control)
-        Dim list = GetAllControls(e, New List(Of Control))
-        Return list
+        Return GetAllControls(e, New List(Of Control))
     End Function
 
     ''' <summary>
     ''' Check the current width of the screen that the Handle Resides on
     ''' </summary>
     ''' <returns>Return the screen width or zero if an error occurs</returns>
-    Public Shared Function GetScreenWidth(ByVal excelWindowHandle As System.IntPtr) As Integer
+    Public Shared Function GetScreenWidth(ByVal windowHandle As System.IntPtr) As Integer
         Try
             ' The working area excludes the taskbar. A missing screen or any error gives 0.
-            Dim s As Screen = Screen.FromHandle(excelWindowHandle)
+            Dim s As Screen = Screen.FromHandle(windowHandle)
             If Not s Is Nothing Then
                 Return s.WorkingArea.Width
             Else
@@ -109,10 +108,10 @@ Public NotInheritable Class DPIUtils
         End Try
     End Function
 
-    Public Shared Function IsShortRibbonTabNames(ByVal excelWindowHandle As System.IntPtr) As Boolean
+    Public Shared Function IsShortRibbonTabNames(ByVal windowHandle As System.IntPtr) As Boolean
         'Above 1.5 Zoom on a screen narrower than QHD Res will use short Ribbon tab names
         If DPIUtils.DPI >= 144 AndAlso
-            DPIUtils.GetScreenWidth(excelWindowHandle) < 2560 Then
+            DPIUtils.GetScreenWidth(windowHandle) < 2560 Then
             Return True
         Else
             Return False

@@ -37,7 +37,7 @@ Public Class ExpandablePanel
     <Description("Caption"), Category("Custom")>
     Public Property Caption As String
         Get
-            Return CType(labelCaption.Text, String)
+            Return labelCaption.Text
         End Get
         Set(ByVal value As String)
             labelCaption.Text = value
@@ -47,7 +47,7 @@ Public Class ExpandablePanel
     <Description("Description"), Category("Custom")>
     Public Property Description As String
         Get
-            Return CType(labelDescription.Text, String)
+            Return labelDescription.Text
         End Get
         Set(ByVal value As String)
             labelDescription.Text = value

@@ -61,12 +61,12 @@ Partial Public Class LineControl
 
         Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
             Dim pen As System.Drawing.Pen = Nothing
-            Dim shadowBrush As System.Drawing.Brush = Nothing
+            Dim gradientBrush As System.Drawing.Brush = Nothing
             If LineColor2 <> Color.Empty Then
                 ' The gradient runs from x=0 to the control's width, LineColor at the left and
                 ' LineColor2 at the right.
-                shadowBrush = New LinearGradientBrush(New Point(0, 0), New Point(Me.Width, 0), LineColor, LineColor2)
-                pen = New System.Drawing.Pen(shadowBrush, 2)
+                gradientBrush = New LinearGradientBrush(New Point(0, 0), New Point(Me.Width, 0), LineColor, LineColor2)
+                pen = New System.Drawing.Pen(gradientBrush, 2)
             Else
                 pen = New Drawing.Pen(LineColor, 2)
             End If
@@ -81,7 +81,7 @@ Partial Public Class LineControl
             End If
             ' The pen and brush are created on every paint and must be disposed here.
             If (pen IsNot Nothing) Then pen.Dispose()
-            If (shadowBrush IsNot Nothing) Then shadowBrush.Dispose()
+            If (gradientBrush IsNot Nothing) Then gradientBrush.Dispose()
         End Sub
     End Class
 End Class

@@ -4,7 +4,7 @@ Namespace weltaTro
 Public Class TabControl
 	Inherits System.Windows.Forms.TabControl
 
-	Private _drawFocusRectangle As Boolean = False
+	Private _showHotkeyPrefix As Boolean = False
 
 	Public Sub New()
 		Me.DrawMode = TabDrawMode.OwnerDrawFixed
@@ -57,8 +57,8 @@ Public Class TabControl
 		pageRect.Y += 1
 		pageRect.Width += 1
 
-		Dim borderStyle As Integer = SystemInformation.Border3DSize.Width
-		pageRect.Inflate(borderStyle, borderStyle)
+		Dim borderWidth As Integer = SystemInformation.Border3DSize.Width
+		pageRect.Inflate(borderWidth, borderWidth)
 		renderer.DrawBackground(e, pageRect)
 
 		Dim index As Integer = 0
@@ -84,16 +84,16 @@ Public Class TabControl
 		If isSelectedIndex Then
 			'Make selected Tab longer and draw only top portion to make it look connected to Tab control
 			currentRect.Height += 10
-			Dim selectedTabRenderer1 As New VisualStyleRenderer(VisualStyleElement.Tab.TabItem.Pressed)
-			selectedTabRenderer1.DrawBackground(e, currentRect)
-			selectedTabRenderer1.DrawEdge(e, currentRect, Edges.Diagonal, EdgeStyle.Sunken, EdgeEffects.Flat)
+			Dim itemRenderer As New VisualStyleRenderer(VisualStyleElement.Tab.TabItem.Pressed)
+			itemRenderer.DrawBackground(e, currentRect)
+			itemRenderer.DrawEdge(e, currentRect, Edges.Diagonal, EdgeStyle.Sunken, EdgeEffects.Flat)
 
 		Else 'non selected Tab
 			' Unselected tabs sit one pixel lower than the selected one.
 			currentRect.Y += 1
-			Dim selectedTabRenderer1 As New VisualStyleRenderer(VisualStyleElement.Tab.TabItem.Normal)
-			selectedTabRenderer1.DrawBackground(e, currentRect)
-			selectedTabRenderer1.DrawEdge(e, currentRect, Edges.Diagonal, EdgeStyle.Sunken, EdgeEffects.Flat)
+			Dim itemRenderer As New VisualStyleRenderer(VisualStyleElement.Tab.TabItem.Normal)
+			itemRenderer.DrawBackground(e, currentRect)
+			itemRenderer.DrawEdge(e, currentRect, Edges.Diagonal, EdgeStyle.Sunken, EdgeEffects.Flat)
 
 		End If
 
@@ -120,7 +120,7 @@ Public Class TabControl
 		Dim stringFormat As New StringFormat()
 		stringFormat.Alignment = StringAlignment.Center
 		stringFormat.LineAlignment = StringAlignment.Center
-		If _drawFocusRectangle Then
+		If _showHotkeyPrefix Then
 			stringFormat.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
 		Else
 			stringFormat.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Hide
@@ -142,13 +142,13 @@ Public Class TabControl
 	''' <summary>
 	''' Keys.Menu is the Alt key. Any other key hides the mnemonic underlines again.
 	''' </summary>
-	Private Sub OnKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+	Private Sub TabControl_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
 		If e.KeyCode = Keys.Menu Then
 			' When focus is in the "tab column", accelerators are active.
-			_drawFocusRectangle = True
+			_showHotkeyPrefix = True
 		Else
 			' When focus is inside the tab, accelerators are not active.
-			_drawFocusRectangle = False
+			_showHotkeyPrefix = False
 		End If
 		Me.UpdateStyles()
 	End Sub

@@ -114,12 +114,12 @@ Namespace weltaTro.CustomControls
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            Dim textRectangle As Rectangle = DisplayRectangle
+            Dim displayRect As Rectangle = DisplayRectangle
             Dim backgroundBrush As SolidBrush, arrowBrush As SolidBrush, textBrush As SolidBrush, borderBrush As SolidBrush, pen As Pen
 
             ' Fill the background
             backgroundBrush = New SolidBrush(Me.bgColor)
-            e.Graphics.FillRectangle(backgroundBrush, textRectangle)
+            e.Graphics.FillRectangle(backgroundBrush, displayRect)
             If backgroundBrush IsNot Nothing Then
                 backgroundBrush.Dispose()
             End If
@@ -131,7 +131,7 @@ Namespace weltaTro.CustomControls
                 pen = New Pen(borderBrush, 1.0F)
                 ' A 1px DrawRectangle covers Width+1 by Height+1 pixels, so the size is reduced by
                 ' one to keep the right and bottom edges visible.
-                e.Graphics.DrawRectangle(pen, New Rectangle(0, 0, textRectangle.Width - 1, textRectangle.Height - 1))
+                e.Graphics.DrawRectangle(pen, New Rectangle(0, 0, displayRect.Width - 1, displayRect.Height - 1))
                 If borderBrush IsNot Nothing Then
                     borderBrush.Dispose()
                 End If
@@ -146,10 +146,10 @@ Namespace weltaTro.CustomControls
             ' Computed during painting and also used for hover tests, so hover cannot match before
             ' the first paint. If arrowWidth is 15 on a 200x23 box, the arrow spans x 184-198 and
             ' y 1-21.
-            arrowRectangle = New Rectangle(textRectangle.X + textRectangle.Width - arrowWidth - 1, _
-                                           textRectangle.Y + 1, _
+            arrowRectangle = New Rectangle(displayRect.X + displayRect.Width - arrowWidth - 1, _
+                                           displayRect.Y + 1, _
                                            arrowWidth, _
-                                           textRectangle.Height - 2)
+                                           displayRect.Height - 2)
 
             ' Draw the text
             If Not String.IsNullOrEmpty(MyBase.Text) Then
@@ -164,8 +164,8 @@ Namespace weltaTro.CustomControls
                 ' pixels.
                 Dim stringRectangle As New Rectangle(MyBase.Padding.Left, _
                                                      0, _
-                                                     textRectangle.Width - MyBase.Padding.Left - arrowRectangle.Width, _
-                                                     textRectangle.Height)
+                                                     displayRect.Width - MyBase.Padding.Left - arrowRectangle.Width, _
+                                                     displayRect.Height)
                 e.Graphics.DrawString(MyBase.Text, textFont, _
                                                     textBrush, _
                                                     stringRectangle, style)
@@ -192,7 +192,7 @@ Namespace weltaTro.CustomControls
             End If
 
             If Me.DroppedDown Then
-                ControlPaint.DrawBorder(e.Graphics, New Rectangle(textRectangle.X, textRectangle.Y, textRectangle.Width, textRectangle.Height), SystemColors.Highlight, ButtonBorderStyle.Solid)
+                ControlPaint.DrawBorder(e.Graphics, displayRect, SystemColors.Highlight, ButtonBorderStyle.Solid)
             End If
 
             ' Draw the arrow

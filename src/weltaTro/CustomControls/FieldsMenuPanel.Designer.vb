@@ -64,7 +64,7 @@ Partial Class FieldsMenuPanel
         Me.datagrid.Size = New System.Drawing.Size(298, 298)
         Me.datagrid.TabIndex = 2
         AddHandler Me.datagrid.CellClick, AddressOf Me.datagrid_CellClick
-        AddHandler Me.datagrid.CellMouseEnter, AddressOf Me.datagrid_MouseEnter
+        AddHandler Me.datagrid.CellMouseEnter, AddressOf Me.datagrid_CellMouseEnter
         AddHandler Me.datagrid.KeyDown, AddressOf Me.datagrid_KeyDown
         '
         'FieldsMenuColumn
@@ -86,7 +86,7 @@ Partial Class FieldsMenuPanel
         Me.Margin = New System.Windows.Forms.Padding(0)
         Me.Name = "FieldsMenuPanel"
         Me.Size = New System.Drawing.Size(300, 300)
-        AddHandler Me.SizeChanged, AddressOf Me.BaseUserControl_SizeChanged
+        AddHandler Me.SizeChanged, AddressOf Me.FieldsMenuPanel_SizeChanged
         CType(Me.datagrid, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 

@@ -42,7 +42,7 @@ Public Class FieldsMenuPanel
             If datagrid.SelectedRows Is Nothing OrElse datagrid.SelectedRows.Count = 0 Then
                 Return -1
             End If
-            Return CInt(datagrid.SelectedRows(0).Index)
+            Return datagrid.SelectedRows(0).Index
         End Get
         Set(ByVal value As Integer)
             ' Out-of-range values are ignored and the current selection stays.
@@ -75,7 +75,7 @@ Public Class FieldsMenuPanel
     End Sub
 
 
-    Private Sub BaseUserControl_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FieldsMenuPanel_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The grid is inset by 1 pixel on each side so the control's BackColor shows as a border.
         ' A 300x300 control gives a 298x298 grid.
         datagrid.Location = New Point(1, 1)
@@ -83,7 +83,7 @@ Public Class FieldsMenuPanel
         datagrid.Columns(0).Width = datagrid.Width
     End Sub
 
-    Private Sub datagrid_MouseEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub datagrid_CellMouseEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         If Not datagrid.SelectedRows.Contains(datagrid.Rows(e.RowIndex)) Then
             datagrid.Rows(e.RowIndex).Selected = True
         End If
