@@ -403,9 +403,9 @@ StrechRight:
     ''' <summary>
     ''' Returns 72 times the argument. For example, 1.5 gives 108.
     ''' </summary>
-    Public Function InchesToPoint(pixels As Single) As Single
+    Public Function InchesToPoint(inches As Single) As Single
 
-        Return 72 * pixels
+        Return 72 * inches
 
     End Function
 

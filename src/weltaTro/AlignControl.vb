@@ -61,7 +61,7 @@ Public Class AlignControl
         End RaiseEvent
     End Event
 
-    Private Sub CustomControlAlign_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub AlignControl_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         UpdateLayout()
     End Sub
 

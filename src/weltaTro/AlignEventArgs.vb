@@ -9,9 +9,9 @@ Namespace weltaTro
 
 		Public State As AlignState
 		
-        Public Sub New(ByVal S As AlignState)
+        Public Sub New(ByVal state As AlignState)
 			MyBase.New()
-			State = S
+			Me.State = state
 		End Sub 'New
 	End Class 'AlignEventArgs
 End Namespace

@@ -4,7 +4,6 @@ Option Explicit On
 Imports Microsoft.VisualBasic
 Imports System.Windows.Forms
 Imports System.Drawing
-Imports System.Resources
 Imports System.Runtime.InteropServices
 Imports PowerPoint = Microsoft.Office.Interop.PowerPoint
 
@@ -33,7 +32,7 @@ Public Class NumberBurner
         End If
         ' Runs after either branch, so it replaces the 1 that EnableNumberTab puts in the start
         ' box.
-        txtStartingSlide.Value = CDec(CStr(AddinModule.CurrentInstance.GetStartNumber))
+        txtStartingSlide.Value = AddinModule.CurrentInstance.GetStartNumber
         txtPrefix.Focus()
         txtPrefix.Text = AddinModule.CurrentInstance.GetNumberPrefix()
 
@@ -113,7 +112,7 @@ Public Class NumberBurner
                 AddinModule.CurrentInstance.SetStartNumber(CLng(txtStartingSlide.Value), False)
                 ' The high number starts one below the start value, e.g. start 5 gives 4.
                 AddinModule.CurrentInstance.SetHighNumber(CLng(txtStartingSlide.Value) - 1, False)
-                AddinModule.CurrentInstance.SetNumberColor(CInt(CStr(btnColor.BackColor.ToArgb)), False)
+                AddinModule.CurrentInstance.SetNumberColor(btnColor.BackColor.ToArgb, False)
                 AddinModule.CurrentInstance.SetDate(oPresentation, False)
                 AddinModule.CurrentInstance.SetPresName(oPresentation, False)
                 AddinModule.CurrentInstance.AddNewNumbers()
@@ -135,7 +134,7 @@ Public Class NumberBurner
             txtPrefix2.Text = AddinModule.CurrentInstance.GetNumberPrefix()
             btnColor.BackColor = Color.FromArgb(AddinModule.CurrentInstance.GetNumberColor() Or &HFF000000)
             txtFontColor2.BackColor = btnColor.BackColor
-            txtStartingSlide.Value = CDec(CStr(AddinModule.CurrentInstance.GetStartNumber))
+            txtStartingSlide.Value = AddinModule.CurrentInstance.GetStartNumber
             txtStartingSlide2.Text = CStr(AddinModule.CurrentInstance.GetHighNumber - 1)
         Else
             MsgBox(GetLocalizedText(12122), MsgBoxStyle.OkOnly)
@@ -154,11 +153,11 @@ Public Class NumberBurner
         myColor = AddinModule.CurrentInstance.GetNumberColor() And &HFFFFFF
         ' Recolours only when the chosen colour differs from the stored one.
         If txtFontColor2.BackColor <> Color.FromArgb(AddinModule.CurrentInstance.GetNumberColor() Or &HFF000000) Then
-            AddinModule.CurrentInstance.SetNumberColor(CInt(CStr(txtFontColor2.BackColor.ToArgb())), False)
+            AddinModule.CurrentInstance.SetNumberColor(txtFontColor2.BackColor.ToArgb(), False)
             AddinModule.CurrentInstance.RecolorSlideNumbers(CInt(myColor))
         End If
         ' Stores the colour even when it has not changed.
-        AddinModule.CurrentInstance.SetNumberColor(CInt(CStr(txtFontColor2.BackColor.ToArgb())), False)
+        AddinModule.CurrentInstance.SetNumberColor(txtFontColor2.BackColor.ToArgb(), False)
         AddinModule.CurrentInstance.UpdateSlideNumbers()
         txtStartingSlide2.Text = CStr(AddinModule.CurrentInstance.GetHighNumber() - 1)
 
@@ -178,7 +177,7 @@ Public Class NumberBurner
         TabControl1.TabPages(1).Enabled = False
         btnColor.BackColor = Color.FromArgb(AddinModule.CurrentInstance.GetNumberColor() Or &HFF000000)
         txtPrefix.Text = AddinModule.CurrentInstance.GetNumberPrefix()
-        txtStartingSlide.Text = CStr(1)
+        txtStartingSlide.Text = "1"
 
     End Sub
 
@@ -205,7 +204,7 @@ Public Class NumberBurner
         ' The selection moves to page 0 before page 1 is disabled.
         Me.TabControl1.SelectedTab = Me.TabPageNumbers
         Me.TabControl1.TabPages(1).Enabled = False
-        txtStartingSlide.Value = CDec(1)
+        txtStartingSlide.Value = 1
 
     End Sub
 

@@ -70,9 +70,9 @@ Partial Public Class NumberBurnerNew
 
     End Sub
 
-    Public Function InchesToPoint(ByVal pixels As Single) As Single
+    Public Function InchesToPoint(ByVal inches As Single) As Single
         ' There are 72 points per inch, so 1.5 gives 108.
-        Return (72 * pixels)
+        Return (72 * inches)
     End Function
 
     Private Const uRealSite As String = "http://www.helpdesk.example"
@@ -82,7 +82,7 @@ Partial Public Class NumberBurnerNew
     Private Const ItalicDescription As String = "Italic"
     Private Const UnderlineDescription As String = "Underline"
     Private Const StrikethroughDescription As String = "Strikethrough"
-    Private Const InchesDescription As String = "{0} in from bottom, centered"
+    Private Const DistBottomCenterDescription As String = "{0} in from bottom, centered"
     Private Const DistTopFromRightDescription As String = "{0} in from top, {1} in from right"
     Private Const DistBottomFromLeftDescription As String = "{0} in from bottom, {1} in from left"
     Private Const DistTopFromLeftDescription As String = "{0} in from top, {1} in from left"

@@ -36,7 +36,7 @@ Namespace weltaTro
         Private ReadOnly Property ParentBackColor() As Color
             Get
                 ' The control must have a parent before it paints, or this read throws.
-                Return CType(Me.Parent, Control).BackColor
+                Return Me.Parent.BackColor
             End Get
         End Property
 
@@ -76,10 +76,9 @@ Namespace weltaTro
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             Dim DispRect As Rectangle = Nothing
             Dim BackBrush As SolidBrush = Nothing
-            Dim BorderBrush As SolidBrush = Nothing
             Dim BorderPen As Pen = Nothing
             Dim TextBrush As SolidBrush = Nothing
-            Dim GrfDrff2 As Rectangle = Nothing
+            Dim BorderRect As Rectangle = Nothing
             Dim stf As StringFormat = Nothing
             Dim fnt As Font = Nothing
             Dim TextRect As RectangleF = Nothing
@@ -93,16 +92,11 @@ Namespace weltaTro
             BackBrush = Nothing
 
             If BorderColor <> Color.Transparent Then
-                BorderBrush = New SolidBrush(BorderColor)
                 BorderPen = New Pen(BorderColor, 1.0F)
                 ' Width and height are one less because DrawRectangle covers one extra pixel on
                 ' the right and bottom; this keeps the border inside the control.
-                GrfDrff2 = New Rectangle(0, 0, DispRect.Width - 1, DispRect.Height - 1)
-                e.Graphics.DrawRectangle(BorderPen, GrfDrff2)
-                If Not BorderBrush Is Nothing Then
-                    BorderBrush.Dispose()
-                End If
-                BorderBrush = Nothing
+                BorderRect = New Rectangle(0, 0, DispRect.Width - 1, DispRect.Height - 1)
+                e.Graphics.DrawRectangle(BorderPen, BorderRect)
                 If Not BorderPen Is Nothing Then
                     BorderPen.Dispose()
                 End If
@@ -173,7 +167,7 @@ Namespace weltaTro
                 Return MyBase.Value
             End Get
             Set(ByVal value As Decimal)
-                MyBase.Value = Convert.ToDecimal(value)
+                MyBase.Value = value
             End Set
         End Property
 

@@ -10,7 +10,6 @@ Partial Public Class NumberBurnerNew
 
         Dim CurPres As PowerPoint.Presentation
         Dim style As FontStyle
-        Dim AS4 As AlignState
 
         'I need to get the current presentation to allow for width and height to be considered when ShapeParms are set
         'in the old version, active window was use, but of course this is not allowed when shifting from slide to note mode.
@@ -53,9 +52,8 @@ Partial Public Class NumberBurnerNew
             nParms.TextBoxHeight = 16
             nParms.TextBoxWidth = 250
 
-            AS4 = Me.AlignControl1.GetAlignState
 
-            Select Case (AS4)
+            Select Case Me.AlignControl1.GetAlignState
 
                 Case AlignState.TopLeft
 
@@ -123,7 +121,6 @@ Partial Public Class NumberBurnerNew
         Dim myStyle As FontStyle
         Dim nAddinModule As AddinModule
         Dim myFont As System.Drawing.Font
-        Dim myConverter As FontConverter
 
         nAddinModule = AddinModule.CurrentInstance
 
@@ -131,9 +128,8 @@ Partial Public Class NumberBurnerNew
         nAddinModule.SetNumberLenght(txtStartingSlide.ValueLength, False)
 
         'set shape parameters for number boxes
-        Dim AS4 As AlignState = Me.AlignControl1.GetAlignState
 
-        Select Case (AS4)
+        Select Case Me.AlignControl1.GetAlignState
 
             Case AlignState.BottomRight
 
@@ -187,10 +183,9 @@ Partial Public Class NumberBurnerNew
         ' This throws if the font name is not an installed family or the size is not numeric.
         myFont = New Font(New System.Drawing.FontFamily(comboFonts.Text), CSng(comboFontSize.Text), myStyle)
 
-        myConverter = New FontConverter
 
         ' The font is stored as an invariant string, so it reads back the same under any culture.
-        nAddinModule.SetFontName(myConverter.ConvertToInvariantString(myFont), False)
+        nAddinModule.SetFontName(New FontConverter().ConvertToInvariantString(myFont), False)
 
     End Sub
 
@@ -270,11 +265,11 @@ Partial Public Class NumberBurnerNew
 
     Private Sub OnUpdateNumbersClick(sender As Object, e As EventArgs) Handles btnReNumber.Click
 
-        Dim x1 As Long
+        Dim oldColor As Long
 
         ' The previous color, cut to its low 24 bits, is read before SetNumberColor replaces it
         ' and is then passed to RecolorSlideNumbers.
-        x1 = AddinModule.CurrentInstance.GetNumberColor And &HFFFFFF
+        oldColor = AddinModule.CurrentInstance.GetNumberColor And &HFFFFFF
 
         ' Formatting is applied before recolouring, realigning and renumbering, so those steps use
         ' the dialog's font and place.
@@ -283,7 +278,7 @@ Partial Public Class NumberBurnerNew
         ' Both sides are opaque, so a difference only in the top byte does not count as a change.
         If btnColor.BackColor <> Color.FromArgb(AddinModule.CurrentInstance.GetNumberColor Or &HFF000000) Then
             AddinModule.CurrentInstance.SetNumberColor(btnColor.BackColor.ToArgb, False)
-            AddinModule.CurrentInstance.RecolorSlideNumbers(CInt(x1))
+            AddinModule.CurrentInstance.RecolorSlideNumbers(CInt(oldColor))
         End If
 
         AddinModule.CurrentInstance.ReAlignSlides()
@@ -333,7 +328,7 @@ Partial Public Class NumberBurnerNew
 
 #Region "Menu"
 
-    Private Sub OnColorBoxClick(sender As Object, e As EventArgs) Handles PictureBox1.Click, PictureBox2.Click, PictureBox3.Click, PictureBox5.Click, PictureBox6.Click, PictureBox7.Click, PictureBox8.Click
+    Private Sub OnPictureBoxClick(sender As Object, e As EventArgs) Handles PictureBox1.Click, PictureBox2.Click, PictureBox3.Click, PictureBox5.Click, PictureBox6.Click, PictureBox7.Click, PictureBox8.Click
 
         ' The tooltip stays visible for 10 seconds.
         ToolTip1.Show(ToolTip1.GetToolTip(TryCast(sender, System.Windows.Forms.PictureBox)), CType(sender, IWin32Window), 10000)

@@ -168,13 +168,12 @@ Partial Public Class NumberBurnerNew
     Private Function BuildAlignDescription() As String
         'Return align values as string
         Dim ReturnString As String
-        Dim AlignState As AlignState = AlignControl1.GetAlignState()
 
         ' The format arguments come vertical first, then horizontal; BottomCenter passes only the
         ' vertical value.
-        Select Case AlignState
+        Select Case AlignControl1.GetAlignState()
             Case AlignState.BottomCenter
-                ReturnString = String.Format(InchesDescription, edDist2.Value)
+                ReturnString = String.Format(DistBottomCenterDescription, edDist2.Value)
             Case AlignState.TopRight
                 ReturnString = String.Format(DistTopFromRightDescription, edDist2.Value, edDist1.Value)
             Case AlignState.BottomLeft
