@@ -229,7 +229,7 @@ Public Class SharedPartsTests
     Public Sub LinesThatAreNotHeadingsAreNeverRewritten()
         Dim blank As New TOCLine("   ", 1, False, New TOC())
         Assert.Equal(TOCLine.LineTypes.Empty, blank.lineType)
-        Assert.False(blank.isTOCLIne())
+        Assert.False(blank.isTOCLine())
         Dim normal As New TOCLine(vbTab & "Plain" & vbTab & "3", 2, False, New TOC())
         Assert.Equal(TOCLine.LineTypes.Normal, normal.lineType)
         For Each line In {blank, normal}

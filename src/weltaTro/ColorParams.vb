@@ -18,7 +18,7 @@ Public Class ColorParams
     Public Property Type As Integer
 
     Public Sub New()
-        Me.ObjectThemeColor = 0
+        Me.ObjectThemeColor = MSO.MsoThemeColorIndex.msoNotThemeColor
         ' Information.RGB(153, 180, 209) is OLE 13743257, and as ARGB it becomes &HFF99B4D1.
         Me.RGB = System.Drawing.ColorTranslator.FromOle(Information.RGB(153, 180, 209)).ToArgb()
         Me.SchemeColor = 0
@@ -27,7 +27,7 @@ Public Class ColorParams
     End Sub
 
     Public Sub New(ByVal mColorFormat As MSO.ColorFormat)
-        Me.ObjectThemeColor = 0
+        Me.ObjectThemeColor = MSO.MsoThemeColorIndex.msoNotThemeColor
         Me.RGB = System.Drawing.ColorTranslator.FromOle(Information.RGB(153, 180, 209)).ToArgb()
         Me.SchemeColor = 0
         Me.TintAndShade = 0.0!

@@ -15,8 +15,8 @@ Public Class MovieName
     Public Sub New(cfile As FileInfo)
         ' A name with no spaces gives one part. In that case the loop below does not run, and
         ' movieNameNoNumber keeps the whole name, extension included.
-        Dim name_parts = cfile.name.Split({" "}, StringSplitOptions.None)
-        extension = cfile.extension
+        Dim name_parts = cfile.Name.Split({" "}, StringSplitOptions.None)
+        extension = cfile.Extension
         'build up movie name
         movieNameNoNumber = name_parts(0)
         ' All parts except the last are joined. For example "Intro Clip 01.mp4" gives "Intro

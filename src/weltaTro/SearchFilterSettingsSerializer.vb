@@ -19,13 +19,13 @@ Public Class SearchFilterSettingsSerializer
     ''' <summary>
     ''' Serializes SearchFilterSetting
     ''' </summary>
-    ''' <param name="filename_2"></param>
-    Public Sub New(filename_2 As String)
-        filename = filename_2
+    ''' <param name="cfilename"></param>
+    Public Sub New(cfilename As String)
+        filename = cfilename
     End Sub
 
-    Public Sub New(filename_2 As String, background_value As Boolean)
-        filename = filename_2
+    Public Sub New(cfilename As String, background_value As Boolean)
+        filename = cfilename
         ' When True, failures only show up in the return value.
         background = background_value
     End Sub

@@ -36,15 +36,15 @@ Public Class ShadowParams
     Public Sub New()
         Me.Blur = 0.0!
         Me.ForeColor = New ColorParams()
-        Me.Obscured = 0
+        Me.Obscured = MsoTriState.msoFalse
         Me.OffsetX = 0.0!
         Me.OffsetY = 0.0!
-        Me.RotateWithShape = 0
+        Me.RotateWithShape = MsoTriState.msoFalse
         Me.Size = 0.0!
-        Me.Style = 1
+        Me.Style = MsoShadowStyle.msoShadowStyleInnerShadow
         Me.Transparency = 0.0!
         Me.Type = -2
-        Me.Visible = 0
+        Me.Visible = MsoTriState.msoFalse
     End Sub
 
     Public Sub PickUpParams(ByVal mShadowFormat As ShadowFormat)

@@ -54,9 +54,9 @@ Namespace weltaTro
 
             FontName = "Segoe UI"
             FontSize = 11
-            FontBold = 0
-            FontShadow = 0
-            FontItalic = 0
+            FontBold = MsoTriState.msoFalse
+            FontShadow = MsoTriState.msoFalse
+            FontItalic = MsoTriState.msoFalse
             FontUnderlineStyle = 0
             FontUnderlineColor = New ColorParams
 
@@ -188,30 +188,30 @@ Namespace weltaTro
                     If tf IsNot Nothing Then Marshal.ReleaseComObject(tf)
                 End Try
 
-                Dim tF2 As PowerPoint.TextFrame2 = .TextFrame2
+                Dim textFrame2 As PowerPoint.TextFrame2 = .TextFrame2
                 Try
-                    If tF2 Is Nothing = False Then
-                        Dim tR2 As Microsoft.Office.Core.TextRange2 = tF2.TextRange
+                    If textFrame2 Is Nothing = False Then
+                        Dim textRng2 As Microsoft.Office.Core.TextRange2 = textFrame2.TextRange
                         Try
-                            Dim f2 As Microsoft.Office.Core.Font2 = tR2.Font
+                            Dim fnt2 As Microsoft.Office.Core.Font2 = textRng2.Font
                             Try
                                 ' Replaces the whole ColorParams instance instead of updating the
                                 ' existing one.
-                                FontUnderlineColor = New ColorParams(f2.UnderlineColor)
-                                FontUnderlineStyle = f2.UnderlineStyle
-                                ShadowFormat.PickUpParams(f2.Shadow)
-                                ' Finally blocks still run on Exit Sub, so f2, tR2 and tF2 are
+                                FontUnderlineColor = New ColorParams(fnt2.UnderlineColor)
+                                FontUnderlineStyle = fnt2.UnderlineStyle
+                                ShadowFormat.PickUpParams(fnt2.Shadow)
+                                ' Finally blocks still run on Exit Sub, so fnt2, textRng2 and textFrame2 are
                                 ' released.
                                 Exit Sub
                             Finally
-                                If f2 IsNot Nothing Then Marshal.ReleaseComObject(f2)
+                                If fnt2 IsNot Nothing Then Marshal.ReleaseComObject(fnt2)
                             End Try
                         Finally
-                            If tR2 IsNot Nothing Then Marshal.ReleaseComObject(tR2)
+                            If textRng2 IsNot Nothing Then Marshal.ReleaseComObject(textRng2)
                         End Try
                     End If
                 Finally
-                    If tF2 IsNot Nothing Then Marshal.ReleaseComObject(tF2)
+                    If textFrame2 IsNot Nothing Then Marshal.ReleaseComObject(textFrame2)
                 End Try
             End With
 
@@ -275,30 +275,30 @@ Namespace weltaTro
                     If tf IsNot Nothing Then Marshal.ReleaseComObject(tf)
                 End Try
 
-                Dim tF2 As PowerPoint.TextFrame2 = .TextFrame2
+                Dim textFrame2 As PowerPoint.TextFrame2 = .TextFrame2
                 Try
-                    If tF2 Is Nothing = False Then
-                        Dim tR2 As Microsoft.Office.Core.TextRange2 = tF2.TextRange
+                    If textFrame2 Is Nothing = False Then
+                        Dim textRng2 As Microsoft.Office.Core.TextRange2 = textFrame2.TextRange
                         Try
-                            Dim f2 As Microsoft.Office.Core.Font2 = tR2.Font
+                            Dim fnt2 As Microsoft.Office.Core.Font2 = textRng2.Font
                             Try
                                 ' Requires FontUnderlineColor and ShadowFormat to be non-Nothing.
                                 ' The constructor sets both.
-                                FontUnderlineColor.ApplyParams(f2.UnderlineColor)
-                                f2.UnderlineStyle = FontUnderlineStyle
-                                ShadowFormat.ApplyParams(f2.Shadow)
+                                FontUnderlineColor.ApplyParams(fnt2.UnderlineColor)
+                                fnt2.UnderlineStyle = FontUnderlineStyle
+                                ShadowFormat.ApplyParams(fnt2.Shadow)
                                 ' The enclosing Finally blocks still release the COM objects after
                                 ' this exit.
                                 Exit Sub
                             Finally
-                                If f2 IsNot Nothing Then Marshal.ReleaseComObject(f2)
+                                If fnt2 IsNot Nothing Then Marshal.ReleaseComObject(fnt2)
                             End Try
                         Finally
-                            If tR2 IsNot Nothing Then Marshal.ReleaseComObject(tR2)
+                            If textRng2 IsNot Nothing Then Marshal.ReleaseComObject(textRng2)
                         End Try
                     End If
                 Finally
-                    If tF2 IsNot Nothing Then Marshal.ReleaseComObject(tF2)
+                    If textFrame2 IsNot Nothing Then Marshal.ReleaseComObject(textFrame2)
                 End Try
             End With
         End Sub

@@ -10,7 +10,7 @@ Public Class TOC
     ''' </summary>
     ''' <param name="line"></param>
     ''' <returns></returns>
-    Public Function isTOCLIne(line As String) As Boolean
+    Public Function isTOCLine(line As String) As Boolean
         Return Not String.IsNullOrWhiteSpace(line)
     End Function
 

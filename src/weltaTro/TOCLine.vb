@@ -49,7 +49,7 @@ Public Class TOCLine
         isControl = cis_control
         ' The parsing steps run only for TOC lines. Empty lines keep their default heading, title
         ' and page values.
-        If Not ctoc.isTOCLIne(line) Then
+        If Not ctoc.isTOCLine(line) Then
             lineType = LineTypes.Empty
         Else
             setPageNumberInString()
@@ -82,8 +82,7 @@ Public Class TOCLine
     ''' </summary>
     ''' <returns></returns>
     Public Function PageCorrespondsString() As Boolean
-        Dim result = parsePageNumber(pageNumberInString)
-        If result = pageNumber Then
+        If parsePageNumber(pageNumberInString) = pageNumber Then
             Return True
         Else
             Return False
@@ -218,8 +217,7 @@ Public Class TOCLine
         If changeID = "" Then
             Return
         End If
-        Dim result = parseHeadingLine(changeID).level
-        changeID = result
+        changeID = parseHeadingLine(changeID).level
     End Sub
 
     ''' <summary>
@@ -247,7 +245,7 @@ Public Class TOCLine
     ''' returns bool, true only the line is a toc line
     ''' </summary>
     ''' <returns></returns>
-    Public Function isTOCLIne() As Boolean
+    Public Function isTOCLine() As Boolean
         Return lineType = LineTypes.Heading Or lineType = LineTypes.Normal
     End Function
 
