@@ -58,9 +58,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property ssldsd4() As String
+        Friend ReadOnly Property SlideNumbersTitle() As String
             Get
-                Return ResourceManager.GetString("ssldsd4", resourceCulture)
+                Return ResourceManager.GetString("SlideNumbersTitle", resourceCulture)
             End Get
         End Property
     End Module

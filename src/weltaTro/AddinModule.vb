@@ -136,7 +136,7 @@ Partial Public Class AddinModule
                 Dim lPresentation As PowerPoint.Presentation = PowerPointApp.ActivePresentation
                 Try
                     If lPresentation.ReadOnly = Microsoft.Office.Core.MsoTriState.msoTrue Then
-                        MsgBox("You are currently in View Read Only mode." + Chr(13) + "Please slide into edit mode before using bt_Slide Numbers.", vbInformation, "bt_Slide Numbers NOT RUNNING")
+                        MsgBox("You are currently in View Read Only mode." + vbCr + "Please slide into edit mode before using bt_Slide Numbers.", vbInformation, "bt_Slide Numbers NOT RUNNING")
                         Return
                     End If
                 Finally
@@ -163,17 +163,17 @@ Partial Public Class AddinModule
             End If
 
             ' check for duplicated slides if option is set
-            Dim t As Dictionary(Of Integer, String) = New Dictionary(Of Integer, String)()
+            Dim duplicates As Dictionary(Of Integer, String) = New Dictionary(Of Integer, String)()
             ' When duplicates are found, their dialog is shown instead of the numbering window,
             ' and the method returns without opening it.
             If Settings.CheckDuplicatesOnStart Then
-                t = FindDuplicates()
+                duplicates = FindDuplicates()
             End If
 
             ' load duplicates, if any
-            If t.Count > 0 Then
+            If duplicates.Count > 0 Then
                 Dim frm = New FormDuplicates()
-                frm.FillTree(t)
+                frm.FillTree(duplicates)
                 ' Wrapping PowerPoint's HWND makes the dialog modal to the PowerPoint window.
                 Dim wrapper As New WindowWrapper(PowerPointApp.HWND)
                 frm.ShowDialog(wrapper)

@@ -3,14 +3,14 @@ Namespace weltaTro
 ''' Form that shows the duplicate slides of the presentation
 ''' </summary>
 Public Class FormDuplicates
-    Private buildString As String
+    Private clipboardText As String
 
     ''' <summary>
     ''' Fill the tree view with the duplicates
     ''' </summary>
     ''' <param name="duplicates">A <see href="https://docs.microsoft.com/en-us/dotnet/api/system.collections.generic.dictionary-2?view=net-5.0">Dictionary</see> containing the slide number and its duplicate's slide number as <see cref="String"/>.</param>
     Public Sub FillTree(duplicates As Dictionary(Of Integer, String))
-        Dim ss = "Slide "
+        Dim slideLabel = "Slide "
         If duplicates.Count > 0 Then
             treeView.Visible = True
             btnCopy.Enabled = True
@@ -18,14 +18,14 @@ Public Class FormDuplicates
                 ' Entries that share a value are grouped under one top-level node keyed by that
                 ' value, and each child is keyed by the entry's own slide number.
                 If treeView.Nodes.ContainsKey(duplicate.Value) Then
-                    treeView.Nodes(treeView.Nodes.IndexOfKey(duplicate.Value)).Nodes.Add(duplicate.Key, ss & duplicate.Key)
+                    treeView.Nodes(treeView.Nodes.IndexOfKey(duplicate.Value)).Nodes.Add(duplicate.Key, slideLabel & duplicate.Key)
                 Else
-                    treeView.Nodes.Add(duplicate.Value, duplicate.Value).Nodes.Add(duplicate.Key, ss & duplicate.Key)
+                    treeView.Nodes.Add(duplicate.Value, duplicate.Value).Nodes.Add(duplicate.Key, slideLabel & duplicate.Key)
                 End If
 
                 ' Each entry adds one line in the form "Slide <value> = <key>", so an entry (7,
                 ' "3") gives "Slide 3 = 7".
-                buildString &= ss & duplicate.Value & " = " & duplicate.Key & Environment.NewLine
+                clipboardText &= slideLabel & duplicate.Value & " = " & duplicate.Key & Environment.NewLine
             Next
             treeView.ExpandAll()
         Else
@@ -59,8 +59,8 @@ Public Class FormDuplicates
 
     Private Sub treeView_CopyToClipboard(sender As Object, e As EventArgs) Handles CopyToolStripMenuItem.Click, btnCopy.Click
         ' Stays Nothing until FillTree finds at least one entry, so copying then does nothing.
-        If buildString IsNot Nothing Then
-            My.Computer.Clipboard.SetText(buildString)
+        If clipboardText IsNot Nothing Then
+            My.Computer.Clipboard.SetText(clipboardText)
         End If
     End Sub
 

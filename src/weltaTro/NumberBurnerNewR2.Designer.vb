@@ -273,7 +273,7 @@ Partial Class NumberBurnerNewR2
         Me.txtStartingSlide.Size = New System.Drawing.Size(148, 23)
         Me.txtStartingSlide.TabIndex = 1
         Me.txtStartingSlide.Value = New Decimal(New Integer() {0, 0, 0, 0})
-        Me.txtStartingSlide.ValueLength = CType(1, Short)
+        Me.txtStartingSlide.ValueLength = 1
         '
         'Label2
         '
@@ -420,7 +420,7 @@ Partial Class NumberBurnerNewR2
         Me.txtStartingSlide2.Size = New System.Drawing.Size(148, 23)
         Me.txtStartingSlide2.TabIndex = 1
         Me.txtStartingSlide2.Value = New Decimal(New Integer() {0, 0, 0, 0})
-        Me.txtStartingSlide2.ValueLength = CType(1, Short)
+        Me.txtStartingSlide2.ValueLength = 1
         '
         'Label5
         '

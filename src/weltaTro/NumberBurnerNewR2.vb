@@ -160,7 +160,7 @@ Public Class NumberBurnerNewR2
         End If
     End Sub
 
-    Private Sub btnUpdate_Click(sender As System.Object, e As System.EventArgs) Handles btnReNumber.Click
+    Private Sub btnReNumber_Click(sender As System.Object, e As System.EventArgs) Handles btnReNumber.Click
         Dim iColor As Long
 
         If btnFormatRoller.Checked = True Then
@@ -201,16 +201,16 @@ Public Class NumberBurnerNewR2
     End Sub
     Private Function IntToString(ByVal iNum As Integer) As String
         Dim x As Integer
-        Dim z As Short
-        Dim sNum As String
-        z = AddinModule.CurrentInstance.GetNumberLenght()
-        sNum = ""
-        For x = 1 To z
-            sNum = sNum & "0"
+        Dim numberLength As Short
+        Dim sFormat As String
+        numberLength = AddinModule.CurrentInstance.GetNumberLenght()
+        sFormat = ""
+        For x = 1 To numberLength
+            sFormat = sFormat & "0"
         Next
         ' The format string is one zero per digit of number length, so a length of 3 turns 7 into
         ' "007". Longer numbers are not cut: 1234 stays "1234".
-        IntToString = iNum.ToString(sNum)
+        IntToString = iNum.ToString(sFormat)
     End Function
     Private Sub TabControl1_Selecting(sender As Object, e As System.Windows.Forms.TabControlCancelEventArgs) Handles TabControl1.Selecting
         ' A disabled TabPage can still be selected by default, so the switch is cancelled here to

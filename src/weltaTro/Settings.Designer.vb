@@ -11,7 +11,7 @@ Public Class Settings
         Return CType(first, String) & CType(second, String)
     End Function
     Friend Shared Function OpenRegistrySubKey(ByVal parentKey As Object, ByVal subKeyName As Object, ByVal writable As Boolean) As Object
-        Return CType(CType(parentKey, Microsoft.Win32.RegistryKey).OpenSubKey(CType(subKeyName, String), writable), Microsoft.Win32.RegistryKey)
+        Return CType(parentKey, Microsoft.Win32.RegistryKey).OpenSubKey(CType(subKeyName, String), writable)
     End Function
     Friend Shared Function CreateRegistrySubKey(ByVal parentKey As Object, ByVal subKeyName As Object) As Object
         Return CType(parentKey, Microsoft.Win32.RegistryKey).CreateSubKey(CType(subKeyName, String))

@@ -202,7 +202,7 @@ Partial Public Class AddinModule
         ' AdxRibbonButtonHelp
         ' 
         Me.AdxRibbonButtonHelp.Caption = "Support"
-        Me.AdxRibbonButtonHelp.Glyph = GetDefaultImageList()
+        Me.AdxRibbonButtonHelp.Glyph = GetHelpGlyph()
         Me.AdxRibbonButtonHelp.Id = "TorretroServicePackHelp"
         Me.AdxRibbonButtonHelp.ImageTransparentColor = System.Drawing.Color.Transparent
         Me.AdxRibbonButtonHelp.Ribbons = AddinExpress.MSO.ADXRibbons.msrPowerPointPresentation
@@ -210,7 +210,7 @@ Partial Public Class AddinModule
         ' AdxRibbonButtonAbout
         ' 
         Me.AdxRibbonButtonAbout.Caption = ""
-        Me.AdxRibbonButtonAbout.Glyph = GetResourceHolder()
+        Me.AdxRibbonButtonAbout.Glyph = GetAboutGlyph()
         Me.AdxRibbonButtonAbout.Id = ""
         Me.AdxRibbonButtonAbout.ImageTransparentColor = System.Drawing.Color.Transparent
         Me.AdxRibbonButtonAbout.Ribbons = AddinExpress.MSO.ADXRibbons.msrPowerPointPresentation

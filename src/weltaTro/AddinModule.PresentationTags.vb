@@ -200,8 +200,7 @@ Partial Public Class AddinModule
             ' The default color is packed by ToArgb with alpha 255 in the high byte. 0xFF99B4D1
             ' therefore comes out as the negative Integer -6703919, and that value round-trips
             ' through CStr and CLng.
-            Dim oColor As System.Drawing.Color = System.Drawing.Color.FromArgb(153, 180, 209)
-            lNumberColor = oColor.ToArgb
+            lNumberColor = System.Drawing.Color.FromArgb(153, 180, 209).ToArgb
         End If
 
         Return lNumberColor
@@ -376,9 +375,7 @@ Partial Public Class AddinModule
 
     '********************************
     Public Function GetFontName() As String
-        Dim value As String = GetValue(m_cnstFONT_NAME_NAME)
-
-        Return value
+        Return GetValue(m_cnstFONT_NAME_NAME)
     End Function
 
     '********************************
@@ -411,8 +408,7 @@ Partial Public Class AddinModule
             SetValue(m_cnstSHAPE_PARAMS_NAME, "", bDelete)
         Else
             ' The setting is kept as one string tag holding the serialized ShapeParams.
-            Dim str As String = value.Serialize
-            SetValue(m_cnstSHAPE_PARAMS_NAME, str, bDelete)
+            SetValue(m_cnstSHAPE_PARAMS_NAME, value.Serialize, bDelete)
         End If
 
     End Sub
@@ -466,14 +462,14 @@ Partial Public Class AddinModule
 
     '********************************
     Public Function GetNumberLenght() As Integer
-        Dim align As Integer
+        Dim numberLength As Integer
 
         ' A missing, cleared or unparsable tag gives 0.
-        If Not Integer.TryParse(GetValue(m_cnstNUMBER_LENGHT_NAME), align) Then
-            align = 0
+        If Not Integer.TryParse(GetValue(m_cnstNUMBER_LENGHT_NAME), numberLength) Then
+            numberLength = 0
         End If
 
-        Return align
+        Return numberLength
     End Function
 
 #End Region

@@ -11,7 +11,6 @@ Partial Public Class AddinModule
         ' Maps slide index to the text of that slide's numbering shape. A slide with two tagged
         ' shapes makes Add throw, because its index is already a key.
         Dim oNumberSlides As New Dictionary(Of Integer, String)
-        Dim results As Dictionary(Of Integer, String)
         Dim objPres As PowerPoint.Presentation = PowerPointApp.ActivePresentation
         Dim slide As PowerPoint.Slide
         Dim shp As PowerPoint.Shape
@@ -64,9 +63,7 @@ Partial Public Class AddinModule
 
         ' Keeps every entry whose text occurs more than once, and all copies of it. {1:"3", 2:"5",
         ' 4:"3"} gives {1:"3", 4:"3"}. With no repeats the result is empty.
-        results = oNumberSlides.Where(Function(x) oNumberSlides.Where(Function(y) y.Value = x.Value).Count() > 1).ToDictionary(Function(y) y.Key, Function(y) y.Value)
-
-        Return results
+        Return oNumberSlides.Where(Function(x) oNumberSlides.Where(Function(y) y.Value = x.Value).Count() > 1).ToDictionary(Function(y) y.Key, Function(y) y.Value)
     End Function
 
     ''' <summary>
@@ -205,12 +202,10 @@ Partial Public Class AddinModule
     ''' Removes every character of sSub from sMin, ignoring case. StrSub("a-b_C", "_c") gives "a-b".
     ''' </summary>
     Public Function StrSub(sMin As String, sSub As String) As String
-        Dim iSub As Long
         Dim i As Long
         StrSub = sMin
         For i = 1 To Len(sSub)
-            iSub = i
-            StrSub = Replace(StrSub, Mid(sSub, iSub, 1), vbNullString, 1, -1, CompareMethod.Text)
+            StrSub = Replace(StrSub, Mid(sSub, i, 1), vbNullString, 1, -1, CompareMethod.Text)
         Next i
     End Function
 
@@ -219,7 +214,7 @@ Partial Public Class AddinModule
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
-        Dim iDelotal As Integer
+        Dim iMovesTotal As Integer
         Dim objPres As PowerPoint.Presentation = PowerPointApp.ActivePresentation
         Try
             Dim slides As PowerPoint.Slides = objPres.Slides
@@ -227,8 +222,8 @@ Partial Public Class AddinModule
                 iSlidesTotal = slides.Count
                 ' Makes twice as many random moves as there are slides. An empty deck gives 0 and
                 ' no move.
-                iDelotal = 2 * iSlidesTotal
-                For k = 1 To iDelotal
+                iMovesTotal = 2 * iSlidesTotal
+                For k = 1 To iMovesTotal
                     ' Reseeds from the timer on each pass.
                     Randomize()
                     ' Int(n * Rnd() + 1) falls in 1..n, so i and j are always valid slide
@@ -303,7 +298,7 @@ Partial Public Class AddinModule
     End Sub
 
     Private Sub OnDeleteClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As System.Boolean)
-        If MsgBox(My.Resources.wantstoreverttopreaddinnumbers2, MsgBoxStyle.YesNo, My.Resources.ssldsd4) = MsgBoxResult.No Then Exit Sub
+        If MsgBox(My.Resources.wantstoreverttopreaddinnumbers2, MsgBoxStyle.YesNo, My.Resources.SlideNumbersTitle) = MsgBoxResult.No Then Exit Sub
         DeleteNumbers()
         SetHighNumber(0, False)
         Dim thisPres = PowerPointApp.ActivePresentation

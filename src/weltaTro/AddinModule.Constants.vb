@@ -68,11 +68,11 @@ Partial Public Class AddinModule
         Return Global.Properties.Resources2.GetBitmap03()
     End Function
 
-    Private Function GetDefaultImageList() As Image
+    Private Function GetHelpGlyph() As Image
         Return Global.Properties.Resources2.GetBitmap04()
     End Function
 
-    Private Function GetResourceHolder() As Image
+    Private Function GetAboutGlyph() As Image
         Return Global.Properties.Resources2.GetBitmap14()
     End Function
 #End Region

@@ -234,10 +234,10 @@ Partial Public Class AddinModule
             With oPresentation
                 With .Slides
                     For I = 1 To .Count
-                        Dim OBJ = GetNumberShape(.Item(I))
-                        If Not OBJ Is Nothing Then
-                            SetDate(OBJ, True)
-                            SetPresName(OBJ, True)
+                        Dim oNumberShape = GetNumberShape(.Item(I))
+                        If Not oNumberShape Is Nothing Then
+                            SetDate(oNumberShape, True)
+                            SetPresName(oNumberShape, True)
                         End If
                     Next I
                 End With
