@@ -5,7 +5,7 @@ Imports weltaTro.ModalSelect.SelectManager
 Imports NativeBounds = NativeMethods.NativeMethods.NativeBounds
 
 ''' <summary>
-''' The floating-form plumbing (issue 5): FormsManager, HostWindowSet and the window geometry.
+''' The floating-form plumbing: FormsManager, HostWindowSet and the window geometry.
 ''' </summary>
 Public Class ModalSelectTests
 

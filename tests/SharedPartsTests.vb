@@ -6,7 +6,7 @@ Imports weltaTro.CustomControls
 Imports PowerPoint = Microsoft.Office.Interop.PowerPoint
 
 ''' <summary>
-''' The parts shared with the sister products (PLAN jobs 13-18): shape parameters, TOC lines,
+''' The parts shared with the sister products: shape parameters, TOC lines,
 ''' search-filter settings, movie names, colours and the custom controls.
 ''' </summary>
 Public Class SharedPartsTests
@@ -31,7 +31,7 @@ Public Class SharedPartsTests
         End Using
     End Function
 
-#Region "Colours, movie names, bookmarks (jobs 16, 17; issue 2)"
+#Region "Colours, movie names, bookmarks"
 
     <Fact>
     Public Sub ColourCodesSplitIntoRedGreenBlue()
@@ -69,7 +69,7 @@ Public Class SharedPartsTests
 
 #End Region
 
-#Region "Shape parameters (job 13)"
+#Region "Shape parameters"
 
     <Fact>
     Public Sub ShapeParamsPickedUpFromATextBoxRoundTripThroughTheTagAndApply()
@@ -183,7 +183,7 @@ Public Class SharedPartsTests
 
 #End Region
 
-#Region "TOC lines (job 14)"
+#Region "TOC lines"
 
     <Fact>
     Public Sub TocLineIsParsedAndItsPageUpdatedThroughTheBookmarks()
@@ -242,7 +242,7 @@ Public Class SharedPartsTests
 
 #End Region
 
-#Region "Search-filter settings (job 15)"
+#Region "Search-filter settings"
 
     <Fact>
     Public Sub SearchFilterSettingsAreSavedAndLoaded()
@@ -273,7 +273,7 @@ Public Class SharedPartsTests
 
 #End Region
 
-#Region "Controls (job 18)"
+#Region "Controls"
 
     <Fact>
     Public Sub ControlsAndMainFormOpenAndPaint()
