@@ -4,34 +4,34 @@ Imports System.Windows.Forms
 Namespace Interop.Geometry
 Module NativeConverter
 
-    Friend Function ToRectangle(e As NativeMethods.NativeMethods.NativeBounds) As Rectangle
+    Friend Function ToRectangle(bounds As NativeMethods.NativeMethods.NativeBounds) As Rectangle
         ' Sizes are edge differences: left 10, right 110 gives width 100; swapped edges give
         ' negative sizes.
-        Return New Rectangle(e.left, e.top, e.right - e.left, e.bottom - e.top)
+        Return New Rectangle(bounds.left, bounds.top, bounds.right - bounds.left, bounds.bottom - bounds.top)
     End Function
 
-    Friend Function GetWidth(ByVal e As NativeMethods.NativeMethods.NativeBounds) As Integer
-        Return e.right - e.left
+    Friend Function GetWidth(ByVal bounds As NativeMethods.NativeMethods.NativeBounds) As Integer
+        Return bounds.right - bounds.left
     End Function
 
-    Friend Function GetHeight(ByVal e As NativeMethods.NativeMethods.NativeBounds) As Integer
-        Return e.bottom - e.top
+    Friend Function GetHeight(ByVal bounds As NativeMethods.NativeMethods.NativeBounds) As Integer
+        Return bounds.bottom - bounds.top
     End Function
 
     ''' <summary>
     ''' Inverse of ToRectangle; stores the right and bottom edges, not width and height.
     ''' </summary>
-    Friend Function FromRectangle(e As Rectangle) As NativeMethods.NativeMethods.NativeBounds
+    Friend Function FromRectangle(rect As Rectangle) As NativeMethods.NativeMethods.NativeBounds
 
-        Dim Rx As New NativeMethods.NativeMethods.NativeBounds
+        Dim bounds As New NativeMethods.NativeMethods.NativeBounds
 
-        With Rx
-            .left = e.Left
-            .top = e.Top
-            .right = e.Right
-            .bottom = e.Bottom
+        With bounds
+            .left = rect.Left
+            .top = rect.Top
+            .right = rect.Right
+            .bottom = rect.Bottom
         End With
-        Return Rx
+        Return bounds
 
     End Function
     Friend Function ToMessage(m As NativeMethods.NativeMethods.NativeMessage) As Message
